@@ -1,0 +1,49 @@
+Imports MSSQLTool.Common
+
+Namespace Command
+    Public Class CmdDatabaseNotExists
+        Inherits CmdBase
+        Implements ICmd
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public ReadOnly Property [Error]() As ErrorManager Implements ICmd.[Error]
+            Get
+                [Error] = m_oErr
+            End Get
+        End Property
+
+        Public Sub Run(ByVal Args As System.Collections.Generic.List(Of ParameterItem)) Implements ICmd.Run
+            Dim sDBName As String
+            Dim sDBState As String
+
+            m_oErr.Clear()
+
+            ' Exactly one parameter, the database name, is required.
+            If Args.Count <> 1 Then
+                m_oErr.Add(ResCommand.MsgWrongParameterCount, _
+                           ResCommand.cmdDatabaseNotExists)
+            Else
+                sDBName = Args.Item(0).Value
+                sDBState = String.Empty
+
+                If TryGetDatabaseStatus(sDBName, sDBState) Then
+                    ' Success here means no matching row was found. An online database is an
+                    ' error, and so is any other state, which is reported with that state.
+                    Select Case sDBState.ToLower.Trim
+                        Case ResCommand.ConstOnline
+                            m_oErr.Add(ResCommand.ErrDatabaseAlreadyExists, sDBName)
+                        Case String.Empty
+                            PrintStatus(ResCommand.MsgDatabaseNotExists, sDBName)
+                        Case Else
+                            m_oErr.Add(ResCommand.ErrDatabaseStateIsNotOnline, sDBName, sDBState)
+                    End Select
+                End If
+            End If
+
+            KillSQLObjects()
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace Configuration
+Partial Public Class FormConfiguration
+	Inherits System.Windows.Forms.Form
+End Class
+End Namespace
