@@ -222,7 +222,7 @@ Module ModMain
     Console.WriteLine(Command())
     Console.WriteLine(String.Empty)
 
-    Console.WriteLine("Example: DotNetCheck -F ""ApplicationPath"" [/R ALL]")
+    Console.WriteLine("Example: DotNetCheck /F ""ApplicationPath"" [/R ALL]")
 
   End Sub
 
