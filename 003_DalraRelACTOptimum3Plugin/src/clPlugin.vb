@@ -336,6 +336,9 @@ Public MustInherit Class clPlugin
         SucheErsetzen = 0
         SucheHinzufügen = 1
         SucheEingrenzen = 2
+        Exported = 3
+        ssmUndVerknuepft = 4
+        ohneDialog = 5
     End Enum
 
     Enum enmRegion
@@ -356,7 +359,7 @@ Public MustInherit Class clPlugin
         Select Case lSuchOrt
             Case enmRegion.Contact
                 Select Case lSuchArt
-                    Case enmACTSuchModus.SucheErsetzen
+                    Case enmACTSuchModus.SucheErsetzen, enmACTSuchModus.Exported, enmACTSuchModus.ssmUndVerknuepft, enmACTSuchModus.ohneDialog
                         Return m_ACTFramework.Lookups.LookupContactsReplace(LookupCriteria, True, True)
                     Case enmACTSuchModus.SucheHinzufügen
                         Return m_ACTFramework.Lookups.LookupContactsAppend(LookupCriteria, m_ACTApp.ApplicationState.CurrentContactQuery)
@@ -365,7 +368,7 @@ Public MustInherit Class clPlugin
                 End Select
             Case enmRegion.Group
                 Select Case lSuchArt
-                    Case enmACTSuchModus.SucheErsetzen
+                    Case enmACTSuchModus.SucheErsetzen, enmACTSuchModus.Exported, enmACTSuchModus.ssmUndVerknuepft, enmACTSuchModus.ohneDialog
                         Return m_ACTFramework.Lookups.LookupGroupsReplace(LookupCriteria)
                     Case enmACTSuchModus.SucheHinzufügen
                         Return m_ACTFramework.Lookups.LookupGroupsAppend(LookupCriteria, m_ACTApp.ApplicationState.CurrentGroupQuery)
@@ -374,7 +377,7 @@ Public MustInherit Class clPlugin
                 End Select
             Case enmRegion.Company
                 Select Case lSuchArt
-                    Case enmACTSuchModus.SucheErsetzen
+                    Case enmACTSuchModus.SucheErsetzen, enmACTSuchModus.Exported, enmACTSuchModus.ssmUndVerknuepft, enmACTSuchModus.ohneDialog
                         Return m_ACTFramework.Lookups.LookupCompaniesReplace(LookupCriteria)
                     Case enmACTSuchModus.SucheHinzufügen
                         Return m_ACTFramework.Lookups.LookupCompaniesAppend(LookupCriteria, m_ACTApp.ApplicationState.CurrentCompanyQuery)

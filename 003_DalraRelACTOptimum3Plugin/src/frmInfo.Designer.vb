@@ -212,7 +212,7 @@ Partial Class frmInfo
         'cmdReg
         '
         Me.cmdReg.Anchor = System.Windows.Forms.AnchorStyles.Bottom
-        Me.cmdReg.DialogResult = System.Windows.Forms.DialogResult.Abort
+        Me.cmdReg.DialogResult = System.Windows.Forms.DialogResult.Retry
         Me.cmdReg.Enabled = False
         Me.cmdReg.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.cmdReg.Location = New System.Drawing.Point(292, 8)

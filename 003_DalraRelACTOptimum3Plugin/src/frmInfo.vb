@@ -206,7 +206,7 @@ Public Class frmInfo
             If oBrowser.MatchCount > 0 Then
                 ' Every matching cell produces its own message box.
                 For i = 0 To oBrowser.MatchCount - 1
-                    sVersionSite = oBrowser.Item(i, "Version")
+                    sVersionSite = oBrowser.Match(i, "Version")
                     If oBrowser.HasAnError Then
                         MsgBox(oBrowser.ErrorMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
                     ElseIf (sVersionSite = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString) Then

@@ -136,7 +136,7 @@ Public Class clACTPlus
     Private Function companyOfCompany(ByVal number1 As Integer, ByVal number2 As Integer) As String
 
         Try
-            companyOfCompany = m_Res.GetTextText(clRes.enmResTextText.textCompanyOfCompany, singularPlural(number1, m_Res.GetTextText(clRes.enmResTextText.TextCompanyS), m_Res.GetTextText(clRes.enmResTextText.TextCompanyP)), singularPlural(number2, m_Res.GetTextText(clRes.enmResTextText.TextCompanyS), m_Res.GetTextText(clRes.enmResTextText.TextCompanyP)))
+            companyOfCompany = m_Res.GetTextText(clRes.enmResTextText.Text_of_, singularPlural(number1, m_Res.GetTextText(clRes.enmResTextText.TextCompanyS), m_Res.GetTextText(clRes.enmResTextText.TextCompanyP)), singularPlural(number2, m_Res.GetTextText(clRes.enmResTextText.TextCompanyS), m_Res.GetTextText(clRes.enmResTextText.TextCompanyP)))
 
         Catch ex As Exception
             MsgBox("Fehler bei der Function companyOfCompany!" & vbCrLf & vbCrLf & ex.Message)
@@ -151,7 +151,7 @@ Public Class clACTPlus
     Private Function groupOfGroup(ByVal number1 As Integer, ByVal number2 As Integer) As String
 
         Try
-            groupOfGroup = m_Res.GetTextText(clRes.enmResTextText.textGroupOfCompany, singularPlural(number1, m_Res.GetTextText(clRes.enmResTextText.TextGroupS), m_Res.GetTextText(clRes.enmResTextText.TextGroupP)), singularPlural(number2, m_Res.GetTextText(clRes.enmResTextText.TextGroupS), m_Res.GetTextText(clRes.enmResTextText.TextGroupP)))
+            groupOfGroup = m_Res.GetTextText(clRes.enmResTextText.Text_of_, singularPlural(number1, m_Res.GetTextText(clRes.enmResTextText.TextGroupS), m_Res.GetTextText(clRes.enmResTextText.TextGroupP)), singularPlural(number2, m_Res.GetTextText(clRes.enmResTextText.TextGroupS), m_Res.GetTextText(clRes.enmResTextText.TextGroupP)))
 
         Catch ex As Exception
             MsgBox("Fehler bei der Function groupOfGroup!" & vbCrLf & vbCrLf & ex.Message)

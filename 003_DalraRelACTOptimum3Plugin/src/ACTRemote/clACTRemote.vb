@@ -212,7 +212,7 @@ Namespace ACTRemote
                     Return ""
                 Else
                     Return "ACTRemote" & vbCrLf & _
-                           Me.m_res.GetTextMsg(clRes.enmResTextMsg.MsgPortNumberOutOfRange, New String() {lMinPort.ToString, lMaxPort.ToString})
+                           Me.m_res.GetTextMsg(clRes.enmResTextMsg.ACTRemotePortRange, New String() {lMinPort.ToString, lMaxPort.ToString})
                 End If
             Else
                 Return ""

@@ -58,7 +58,7 @@ Public Class frmACTReplace2
             ' rejected here, because both the match test and the lookup below treat the term as
             ' literal text.
             If cbSuchen.Text <> "{0}" And cbSuchen.Text.IndexOf("{0}") >= 0 Then
-                MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ACTReplaceSuchbegriff2, "{0}", cbSuchen.Text))
+                MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ACTReplacePlatzhalter, "{0}", cbSuchen.Text))
                 Exit Sub
             End If
 
@@ -77,7 +77,7 @@ Public Class frmACTReplace2
                     Case clPlugin.enmRegion.Contact
                         'Zugriff auf ACT
                         If m_ACTApp.ApplicationState.CurrentContactList Is Nothing Then
-                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.FormularNichtEingelesen, ACTReplaceClass.getRegionListName(lFormularMode), "ACTReplace2"), MsgBoxStyle.YesNo)
+                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ListeNichtGeladen, ACTReplaceClass.getRegionListName(lFormularMode), "ACTReplace2"), MsgBoxStyle.YesNo)
                                 Case vbYes
                                     m_ACTApp.UIContactManager.ShowListView()
                                 Case vbNo
@@ -87,7 +87,7 @@ Public Class frmACTReplace2
                     Case clPlugin.enmRegion.Group
                         'Zugriff auf ACT
                         If m_ACTApp.ApplicationState.CurrentGroupList Is Nothing Then
-                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.FormularNichtEingelesen, ACTReplaceClass.getRegionListName(lFormularMode), "ACTReplace2"), MsgBoxStyle.YesNo)
+                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ListeNichtGeladen, ACTReplaceClass.getRegionListName(lFormularMode), "ACTReplace2"), MsgBoxStyle.YesNo)
                                 Case vbYes
                                     m_ACTApp.UIGroupManager.ShowListView()
                                 Case vbNo
@@ -97,7 +97,7 @@ Public Class frmACTReplace2
                     Case clPlugin.enmRegion.Company
                         'Zugriff auf ACT
                         If m_ACTApp.ApplicationState.CurrentCompanyList Is Nothing Then
-                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.FormularNichtEingelesen, ACTReplaceClass.getRegionListName(lFormularMode), "ACTReplace2"), MsgBoxStyle.YesNo)
+                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ListeNichtGeladen, ACTReplaceClass.getRegionListName(lFormularMode), "ACTReplace2"), MsgBoxStyle.YesNo)
                                 Case vbYes
                                     m_ACTApp.UICompanyManager.ShowListView()
                                 Case vbNo

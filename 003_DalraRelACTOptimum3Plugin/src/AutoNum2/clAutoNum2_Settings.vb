@@ -396,7 +396,7 @@ Public Class clAutoNum2Settings
                             ' gives 1000. The question is asked at most once per run, because
                             ' bMeldung is cleared after either answer.
                             If bMeldung = True AndAlso lNumber >= (10 ^ lSize) Then
-                                Select Case MsgBox(m_res.GetTextMsg(clRes.enmResTextMsg.frmAN_txt5, New String() {lNumber.ToString, lSize.ToString}), MsgBoxStyle.YesNo, "Nummerierung fortsetzen?")
+                                Select Case MsgBox(m_res.GetTextMsg(clRes.enmResTextMsg.ZuWenigStellen, New String() {lNumber.ToString, lSize.ToString}), MsgBoxStyle.YesNo, "Nummerierung fortsetzen?")
                                     Case MsgBoxResult.Yes
 
                                     Case MsgBoxResult.No

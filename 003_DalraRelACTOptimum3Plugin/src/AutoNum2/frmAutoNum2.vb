@@ -132,7 +132,7 @@ Namespace AutoNum2
                             ' If there is no current list, Yes opens the list view and numbering
                             ' continues. No cancels the whole run.
                             If m_ACTApp.ApplicationState.CurrentContactList Is Nothing Then
-                                Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.KeineListeMitNeuladen, AutoNumClass.getRegionListName(lFormularMode), "AutoNum2"), MsgBoxStyle.YesNo)
+                                Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ListeNichtGeladen, AutoNumClass.getRegionListName(lFormularMode), "AutoNum2"), MsgBoxStyle.YesNo)
                                     Case MsgBoxResult.Yes
                                         m_ACTApp.UIContactManager.ShowListView()
                                     Case MsgBoxResult.No
@@ -142,7 +142,7 @@ Namespace AutoNum2
 
                         Case clPlugin.enmRegion.Group
                             If m_ACTApp.ApplicationState.CurrentGroupList Is Nothing Then
-                                Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.KeineListeMitNeuladen, AutoNumClass.getRegionListName(lFormularMode), "AutoNum2"), MsgBoxStyle.YesNo)
+                                Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ListeNichtGeladen, AutoNumClass.getRegionListName(lFormularMode), "AutoNum2"), MsgBoxStyle.YesNo)
                                     Case MsgBoxResult.Yes
                                         m_ACTApp.UIGroupManager.ShowListView()
                                     Case MsgBoxResult.No
@@ -152,7 +152,7 @@ Namespace AutoNum2
 
                         Case clPlugin.enmRegion.Company
                             If m_ACTApp.ApplicationState.CurrentCompanyList Is Nothing Then
-                                Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.KeineListeMitNeuladen, AutoNumClass.getRegionListName(lFormularMode), "AutoNum2"), MsgBoxStyle.YesNo)
+                                Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ListeNichtGeladen, AutoNumClass.getRegionListName(lFormularMode), "AutoNum2"), MsgBoxStyle.YesNo)
                                     Case MsgBoxResult.Yes
                                         m_ACTApp.UICompanyManager.ShowListView()
                                     Case MsgBoxResult.No
@@ -234,7 +234,7 @@ Namespace AutoNum2
                                 If bMeldung = True Then
                                     ' wurden um die Meldungsmenge überschritten?
                                     If lHighestNumber >= Math.Pow(10, lStellen) Then
-                                        Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.MeldungMengeUeberschritten, lHighestNumber.ToString, lStellen.ToString), MsgBoxStyle.YesNo, "Nummerierung fortsetzen?")
+                                        Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ZuWenigStellen, lHighestNumber.ToString, lStellen.ToString), MsgBoxStyle.YesNo, "Nummerierung fortsetzen?")
                                             Case MsgBoxResult.Yes
                                             Case MsgBoxResult.No
                                                 bAbbruch = True
@@ -326,7 +326,7 @@ Namespace AutoNum2
                                     If bMeldung = True Then
                                         ' wurden um die Meldungsmenge überschritten?
                                         If lHighestNumber >= Math.Pow(10, lStellen) Then
-                                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.MeldungMengeUeberschritten, lHighestNumber.ToString, lStellen.ToString), MsgBoxStyle.YesNo, "Nummerierung fortsetzen?")
+                                            Select Case MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.ZuWenigStellen, lHighestNumber.ToString, lStellen.ToString), MsgBoxStyle.YesNo, "Nummerierung fortsetzen?")
                                                 Case MsgBoxResult.Yes
                                                 Case MsgBoxResult.No
                                                     bAbbruch = True

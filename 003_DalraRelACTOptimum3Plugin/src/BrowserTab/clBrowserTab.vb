@@ -695,7 +695,7 @@ Public Class clBrowserTab
                         Else
                             ReDim sTabPageError(0)
                         End If
-                        sTabPageError(sTabPageError.Length - 1) = """" + sFieldPath + """" + ControlChars.CrLf + m_Res.GetTextMsg(clRes.enmResTextMsg.BTWrongFieldPath5, m_Res.GetTextText(clRes.enmResTextText.TextFieldKindS) + " """ + aFieldPartsOfPath(1) + """")
+                        sTabPageError(sTabPageError.Length - 1) = """" + sFieldPath + """" + ControlChars.CrLf + m_Res.GetTextMsg(clRes.enmResTextMsg.BTErrorFieldUnknown, m_Res.GetTextText(clRes.enmResTextText.TextFieldKindS) + " """ + aFieldPartsOfPath(1) + """")
                 End Select
 
             Case Else
@@ -705,7 +705,7 @@ Public Class clBrowserTab
                 Else
                     ReDim sTabPageError(0)
                 End If
-                sTabPageError(sTabPageError.Length - 1) = """" + sFieldPath + """" + ControlChars.CrLf + m_Res.GetTextMsg(clRes.enmResTextMsg.BTWrongFieldPath5, m_Res.GetTextText(clRes.enmResTextText.TextProgramS) + " """ + aFieldPartsOfPath(0) + """")
+                sTabPageError(sTabPageError.Length - 1) = """" + sFieldPath + """" + ControlChars.CrLf + m_Res.GetTextMsg(clRes.enmResTextMsg.BTErrorFieldUnknown, m_Res.GetTextText(clRes.enmResTextText.TextProgramS) + " """ + aFieldPartsOfPath(0) + """")
         End Select
         ' Cleared again here so the next placeholder starts from False. An unknown field adds an
         ' error entry and yields an empty string, so the rest of the URL is still built.
@@ -717,7 +717,7 @@ Public Class clBrowserTab
             Else
                 ReDim sTabPageError(0)
             End If
-            sTabPageError(sTabPageError.Length - 1) = """" + sFieldPath + """" + ControlChars.CrLf + m_Res.GetTextMsg(clRes.enmResTextMsg.BTWrongFieldPath5, m_Res.GetTextText(clRes.enmResTextText.TextFieldS) + " """ + aFieldPartsOfPath(2) + """")
+            sTabPageError(sTabPageError.Length - 1) = """" + sFieldPath + """" + ControlChars.CrLf + m_Res.GetTextMsg(clRes.enmResTextMsg.BTErrorFieldUnknown, m_Res.GetTextText(clRes.enmResTextText.TextFieldS) + " """ + aFieldPartsOfPath(2) + """")
             Return ""
         Else
             Return sFieldValue

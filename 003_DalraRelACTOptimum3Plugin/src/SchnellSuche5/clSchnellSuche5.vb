@@ -320,7 +320,7 @@ Namespace SchnellSuche5
                                     If lRet = 0 Then
                                         ' A result of 0 shows the information message with the
                                         ' text as typed, not the trimmed term.
-                                        MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.MSSchnellSuchePlugin, _
+                                        MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.NichtsGefunden, _
                                                                 frmSchnellSuche5.cbSuche.Text), MsgBoxStyle.Information)
                                     End If
 
@@ -333,7 +333,7 @@ Namespace SchnellSuche5
                                     '---Prüfen, ob Fehlermeldung anzeigen: Kontaktansicht?
 
                                     If lRet = 0 Then
-                                        MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.MSSchnellSuchePlugin, _
+                                        MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.NichtsGefunden, _
                                                                 frmSchnellSuche5.cbSuche.Text), MsgBoxStyle.Information)
                                     End If
 
@@ -346,7 +346,7 @@ Namespace SchnellSuche5
                                     '---Prüfen, ob Fehlermeldung anzeigen: Kontaktansicht?
 
                                     If lRet = 0 Then
-                                        MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.MSSchnellSuchePlugin, _
+                                        MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.NichtsGefunden, _
                                                                 frmSchnellSuche5.cbSuche.Text), MsgBoxStyle.Information)
                                     End If
 

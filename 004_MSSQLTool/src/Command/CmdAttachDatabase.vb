@@ -22,7 +22,7 @@ Public Class CmdAttachDatabase
 
         ' Expects exactly three arguments: database name, data file, log file.
         If Args.Count <> 3 Then
-            m_oErr.Add(ResCommand.MsgWrongParameterCount, ResCommand.cmdDatabaseExists)
+            m_oErr.Add(ResCommand.MsgWrongParameterCount, ResCommand.cmdAttachDatabase)
         Else
             sDatabase = Args(0).Value
             sMDFFileName = Args(1).Value

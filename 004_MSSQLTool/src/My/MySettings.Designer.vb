@@ -42,5 +42,30 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=.\ACT7;Initial Catalog=master;Integrated Security=True")>  _
+        Public ReadOnly Property ACT7ConnectionString() As String
+            Get
+                Return CType(Me("ACT7ConnectionString"),String)
+            End Get
+        End Property
     End Class
+End Namespace
+
+Namespace My
+    
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.MSSQLTool.My.MySettings
+            Get
+                Return Global.MSSQLTool.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
