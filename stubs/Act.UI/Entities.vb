@@ -205,7 +205,7 @@ Namespace Act.Framework.MutableEntities
         End Function
     End Class
 
-    ''' <summary>A field of one record type (Name = table.column).</summary>
+    ''' <summary>A field of one record type (Name = its column, e.g. FULLNAME; TableName = its table).</summary>
     Partial Public MustInherit Class MutableEntityFieldDescriptor
         Private ReadOnly m_Table As String
         Private ReadOnly m_Column As String
@@ -225,7 +225,7 @@ Namespace Act.Framework.MutableEntities
 
         Public ReadOnly Property Name() As String
             Get
-                Return m_Table & "." & m_Column
+                Return m_Column
             End Get
         End Property
 

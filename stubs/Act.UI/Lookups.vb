@@ -115,8 +115,10 @@ Namespace Act.Framework.Lookups
                 Case OperatorEnum.OpEndsWith
                     Return ci.IsSuffix(text, sValue, opt)
                 Case OperatorEnum.Like, OperatorEnum.NotLike
-                    Dim pattern As String = sValue.Replace("%", "*").Replace("_", "?")
-                    Dim b As Boolean = Microsoft.VisualBasic.CompilerServices.LikeOperator.LikeString(text, pattern, CompareMethod.Text)
+                    ' The pattern (wildcards % and _) matches from the start of the value, as if ending in %;
+                    ' an empty pattern matches an empty field only.
+                    Dim pattern As String = sValue.Replace("[", "[[]").Replace("#", "[#]").Replace("%", "*").Replace("_", "?") & "*"
+                    Dim b As Boolean = If(sValue = "", text.Trim = "", Microsoft.VisualBasic.CompilerServices.LikeOperator.LikeString(text, pattern, CompareMethod.Text))
                     Return If(m_Operator = OperatorEnum.Like, b, Not b)
                 Case OperatorEnum.EqualsNothing, OperatorEnum.OpNoData
                     Return text.Trim = ""

@@ -17,7 +17,7 @@ Namespace Act.Framework
         Public Function FindField(ByVal name As String) As Act.Framework.MutableEntities.MutableEntityFieldDescriptor
             If name Is Nothing Then Return Nothing
             For Each f As Act.Framework.MutableEntities.MutableEntityFieldDescriptor In Fields
-                If String.Equals(f.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(f.ColumnName, name, StringComparison.OrdinalIgnoreCase) Then Return f
+                If String.Equals(f.Name, name, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(f.TableName & "." & f.ColumnName, name, StringComparison.OrdinalIgnoreCase) Then Return f
             Next
             Return Nothing
         End Function

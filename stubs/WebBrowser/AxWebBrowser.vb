@@ -143,6 +143,12 @@ Namespace AxSHDocVw
             RaiseEvent StatusTextChange(Me, New DWebBrowserEvents2_StatusTextChangeEvent(m_URL))
         End Sub
 
+        ''' <summary>Lays the text out again when shown (Mono skips the docking of a control sized while hidden).</summary>
+        Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Visible Then PerformLayout()
+        End Sub
+
         Private Sub ShowText()
             m_Box.Text = "URL: " & m_URL & vbCrLf & vbCrLf & If(m_Doc Is Nothing, "", m_Doc.Text)
         End Sub

@@ -15,13 +15,13 @@ Public Class Host
         End Get
     End Property
 
-    Public Sub New(Optional ByVal user As String = "", Optional ByVal keepConfig As Boolean = False)
+    Public Sub New(Optional ByVal user As String = "", Optional ByVal keepConfig As Boolean = False, Optional ByVal dataFile As String = "ActSample.xml")
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", ConfigHome)
         If Not keepConfig AndAlso File.Exists(ConfigFile) Then File.Delete(ConfigFile)
         App = New Act.UI.ActApplication
         Plugin = New clACTOptimum
         Plugin.OnLoad(App)
-        App.LogOn(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ActSample.xml"), user)
+        App.LogOn(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, dataFile), user)
     End Sub
 
     Public Function MenuEntry(ByVal urn As clRes.enmResTextURN) As Act.UI.Core.CommandBarControl
@@ -30,6 +30,11 @@ Public Class Host
 
     ''' <summary>Clicks the menu entry; each dialog that opens is passed to the handler (which must close it).</summary>
     Public Sub ClickWithDialogs(ByVal urn As clRes.enmResTextURN, ByVal onDialog As Action(Of Form))
+        WithDialogs(Sub() MenuEntry(urn).PerformClick(), onDialog)
+    End Sub
+
+    ''' <summary>Runs the action; each modal dialog that opens meanwhile is passed to the handler (which must close it).</summary>
+    Public Sub WithDialogs(ByVal action As Action, ByVal onDialog As Action(Of Form))
         Dim seen As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub(s, e)
@@ -42,7 +47,7 @@ Public Class Host
                            End Sub
         t.Start()
         Try
-            MenuEntry(urn).PerformClick()
+            action()
         Finally
             t.Stop()
             t.Dispose()

@@ -381,7 +381,7 @@ Public Class clBrowserTabPage : Inherits TabPage
         Try
             ' Each release step has its own Try and only shows a message, so KillBrowser does not
             ' throw and the browser step runs even if the document step fails.
-            If Not Me.m_oDoc Is Nothing Then
+            If Not Me.m_oDoc Is Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(m_oDoc) Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oDoc)
             End If
         Catch ex As System.Exception
@@ -390,13 +390,15 @@ Public Class clBrowserTabPage : Inherits TabPage
 
         Try
             If (Not Me.webBrowser Is Nothing) Then
-                ' This depends on a private field of AxHost. If GetField returns Nothing, the next
-                ' calls throw into the Catch below and the browser is not disposed.
+                ' This depends on a private field of AxHost (absent where the control is no ActiveX
+                ' host, as under Mono): without it the browser is disposed directly.
                 Dim field As FieldInfo = GetType(System.Windows.Forms.AxHost).GetField("oleSite", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If field IsNot Nothing Then
                 Dim comp As Object = field.GetValue(Me.webBrowser)
                 ' Suppresses the finalizer of the OLE site so it does not run against the ActiveX
                 ' control after Dispose.
                 GC.SuppressFinalize(comp)
+                End If
 
                 Me.webBrowser.Dispose()
                 Me.webBrowser = Nothing
