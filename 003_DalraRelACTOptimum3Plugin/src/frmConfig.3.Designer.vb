@@ -884,7 +884,6 @@ Partial Public Class frmConfig
         'cbFieldContact
         '
         Me.cbFieldContact.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbFieldContact.ItemHeight = 13
         Me.cbFieldContact.Location = New System.Drawing.Point(16, 32)
         Me.cbFieldContact.Name = "cbFieldContact"
         Me.cbFieldContact.Size = New System.Drawing.Size(192, 21)
@@ -1096,7 +1095,6 @@ Partial Public Class frmConfig
         'cbFieldGroup
         '
         Me.cbFieldGroup.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbFieldGroup.ItemHeight = 13
         Me.cbFieldGroup.Location = New System.Drawing.Point(16, 32)
         Me.cbFieldGroup.Name = "cbFieldGroup"
         Me.cbFieldGroup.Size = New System.Drawing.Size(192, 21)
@@ -1259,7 +1257,6 @@ Partial Public Class frmConfig
         'cbFieldCompany
         '
         Me.cbFieldCompany.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbFieldCompany.ItemHeight = 13
         Me.cbFieldCompany.Location = New System.Drawing.Point(16, 32)
         Me.cbFieldCompany.Name = "cbFieldCompany"
         Me.cbFieldCompany.Size = New System.Drawing.Size(192, 21)
