@@ -38,7 +38,7 @@ Public Class ACTApplication
     ''' <summary>
     ''' {0} is filled with cACTRemoteServerName; the key is read under HKEY_CURRENT_USER.
     ''' </summary>
-    Private Const cACTRemoteRegistryKeyRemoteHostURL As String = "SOFTWARE\Jalnelia-Solsanor\Remoting\{0}"
+    Private Const cACTRemoteRegistryKeyRemoteHostURL As String = "SOFTWARE\DalraRel\Remoting\{0}"
     Private Const cACTRemoteRegistryValueRemoteHostURL As String = "RemotingURL"
 
 

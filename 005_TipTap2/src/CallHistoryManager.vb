@@ -625,7 +625,7 @@ Public Class CallHistoryManager
         oThis = Me.m_CallList.Item(oCallItem.CallID)
 
         'If Reference not available in Internal List than add Call-History to ListView and Database
-        If oCallItem Is Nothing Then
+        If oThis Is Nothing Then
             'Should not Happen
             Me.AddHistoryItem(oCallItem) : Exit Sub
         End If

@@ -93,6 +93,17 @@ Public Class CallHistoryManagerRes
         DalraRelAreaCode = 27
         DalraRelName = 28
         DalraRelCity = 29
+        CantOpenDatabase = 30
+        CantLoadData = 31
+        CantCreateNewDatabase = 32
+        CantAddTableToDatabase = 33
+        CantWriteEnumDataToAccessTable = 34
+        CantFindTableInDatabase = 35
+        CantFindTableColumnInDatabase = 36
+        CantFindColumnInTable = 37
+        CantDeleteLockedFile = 38
+        EnumValueKnown = 39
+        DeletingOldCallHistoryItems = 40
     End Enum
 
 End Class

@@ -377,15 +377,15 @@ Partial Public Class FormTipTap
 			' Each match overwrites sName and sAddress, so only the last match's values are
 			' returned.
 			For iFor = 0 To oHTTPBrowser.MatchCount - 1
-				sName = oHTTPBrowser.Item(iFor, "Name").Trim
-				sAddress = oHTTPBrowser.Item(iFor, "Address").Trim
+				sName = oHTTPBrowser.Match(iFor, "Name").Trim
+				sAddress = oHTTPBrowser.Match(iFor, "Address").Trim
 				' A name that starts with a link tag is searched again with sNameRegExp to get the
 				' link text.
 				If sName.Length > 0 AndAlso sName.IndexOf("<a") = 0 Then
 					oHTTPBrowser.HTMLCode = sName
 					oHTTPBrowser.RegExp = sNameRegExp
 					oHTTPBrowser.Search()
-					sName = oHTTPBrowser.Item(iFor, "Name").Trim
+					sName = oHTTPBrowser.Match(iFor, "Name").Trim
 				End If
 				If sAddress.Length > 0 Then
 					' Line breaks in the address become ", " and raw CR/LF characters are removed,

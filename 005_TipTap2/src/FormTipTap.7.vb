@@ -1,8 +1,6 @@
 Partial Public Class FormTipTap
     Inherits System.Windows.Forms.Form
 
-    ' API Funktion um ein Fenster in den Vordergrund zu bringen
-    Private Declare Function SetForegroundWindow Lib "user32" Alias "SetForegroundWindow" (ByVal hwnd As IntPtr) As Integer
 
 #Region " Variablendeklaration "
 #End Region

@@ -91,6 +91,7 @@ Public Class GlobalRes
     txtTheValueWasCopiedInTheClipboard
     txtExternalCommand
     txtUnknownCommand
+    ACTOpeningDatabase
   End Enum
 
   Public Sub New(ByVal ResName As String)

@@ -36,6 +36,10 @@ Public Class TapiManagerRes
         CantTransferCall
         CantBlindTransferCall
         CantAcceptCall
+        CantOpenDatabaseFile
+        CantExecuteSqlStatement
+        CantReadDataFromDatabase
+        CantOpenTapiDevice
     End Enum
 
     Public Enum Icon

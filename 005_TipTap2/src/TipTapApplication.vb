@@ -131,6 +131,8 @@ ReloadDatabase:
         End Try
         Debug.WriteLine("After Run")
 
+        ' Mono disposes the thread's other forms, the splash screen too, when the main form's loop ends.
+        If g_frmSplashScreen.IsDisposed Then g_frmSplashScreen = New FormSplashScreen
         g_frmSplashScreen.Visible = True
 
         PrintStatus("Konfiguration speichern...")

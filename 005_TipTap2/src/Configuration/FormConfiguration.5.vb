@@ -23,12 +23,12 @@ Namespace Configuration
             For i = 0 To Tapi.LineCount - 1
                 ' Names are compared case-insensitively. When no line matches the stored name,
                 ' LineID stays 0 and the first line is preselected.
-                If Tapi.Item(i).ToLower = Config.Tapi.DeviceName.ToLower Then
+                If Tapi.LineName(i).ToLower = Config.Tapi.DeviceName.ToLower Then
                     'At first store the name of the TAPI line
-                    LineID = cbxTAPIDevice.Items.Add(Tapi.Item(i))
+                    LineID = cbxTAPIDevice.Items.Add(Tapi.LineName(i))
                 Else
                     'populate the combobox
-                    cbxTAPIDevice.Items.Add(Tapi.Item(i))
+                    cbxTAPIDevice.Items.Add(Tapi.LineName(i))
                 End If
             Next
             'Set the selected name in the combobox
@@ -389,8 +389,8 @@ Namespace Configuration
                         .Tag = DialogDataSource.txbOptions.Text.Trim
                     End With
                     'redo loop when name already exists
-                    If Configuration.g_Configuration.DataSourceList.Contains(NewItem.Name) Then
-                        MsgBox(String.Format(m_Res.GetText(TipTapConfigurationRes.Text.txtDataSourceAlreadyExists, NewItem.Name)), MsgBoxStyle.Information)
+                    If g_Configuration.DataSourceList.Contains(NewItem.Name) Then
+                        MsgBox(String.Format(m_Res.GetText(TipTapConfigurationRes.Text.DataSourceAlreadyExist, NewItem.Name)), MsgBoxStyle.Information)
                     Else
                         Exit Do 'Leave the loop if the name is not used.
                     End If
@@ -402,8 +402,11 @@ Namespace Configuration
 
             ' The new source goes into g_Configuration at once, not in ChangeConfigurationValues,
             ' so it is kept even if this dialog is later cancelled.
-            Configuration.g_Configuration.DataSourceList.Add(NewItem)
-            lvDataSources.Items.Add(NewItem.Name, CInt(NewItem.Type)).SubItems.Add(NewItem.Tag)
+            g_Configuration.DataSourceList.Add(NewItem)
+            With lvDataSources.Items.Add(NewItem.Name, CInt(NewItem.Type))
+                .SubItems.Add(NewItem.Tag)
+                .Tag = NewItem.ID
+            End With
             CheckDataSourceCount()
             AutoSizeListViewColumns()
             m_bSearchCacheChanged = True
