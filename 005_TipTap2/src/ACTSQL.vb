@@ -40,9 +40,8 @@ Public Class ACTSQL
         Dim oBuilder As New SqlConnectionStringBuilder
         ClearError()
         Disconnect()
-        oBuilder.DataSource = m_sServer
-        oBuilder.InitialCatalog = m_sDatabase
-        oBuilder.IntegratedSecurity = True
+        ' Server and database go into the setting ACTSQLConnectionString of the .exe.config ({0}, {1}).
+        oBuilder.ConnectionString = String.Format(System.Configuration.ConfigurationManager.AppSettings("ACTSQLConnectionString"), m_sServer, m_sDatabase)
         oBuilder.ConnectTimeout = g_Configuration.ACTSQL.SQLConnectionTimeOut
         Try
             m_Connection = New SqlConnection(oBuilder.ConnectionString)

@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft SQL Server: the database engine. The catalog of databases (master.sys.databases) is the
 ' table "databases" of the sqlite file master.db in the data folder; every other database is the sqlite file that
-' was attached as its data file. Statements run on Mono.Data.Sqlite after a minimal translation of T-SQL.
+' was attached as its data file. Statements run on Mono.Data.Sqlite after a minimal translation of T-SQL. A seed
+' script <name>.sql (the sample ACT! database ACTDemo.sql) fills the data file of that database when seeding.
 
 ''' <summary>A column of a rowset.</summary>
 Public Class ColumnInfo
@@ -48,7 +49,7 @@ Public Class Engine
 
     Private Sub Seed(ByVal SeedDirectory As String)
         For Each sFile In Directory.GetFiles(SeedDirectory)
-            If Path.GetFileName(sFile) <> "databases.txt" Then
+            If Path.GetFileName(sFile) <> "databases.txt" AndAlso Path.GetExtension(sFile) <> ".sql" Then
                 File.Copy(sFile, Path.Combine(m_sDataDirectory, Path.GetFileName(sFile)), True)
             End If
         Next
@@ -60,6 +61,12 @@ Public Class Engine
                 Execute(oCon, "Insert Into databases Values (@n, @s, @f1, @f2)", aPart(0), aPart(1), _
                         If(aPart(2) = "", "", Path.Combine(m_sDataDirectory, aPart(2))), _
                         If(aPart(3) = "", "", Path.Combine(m_sDataDirectory, aPart(3))))
+                Dim sScript = Path.Combine(SeedDirectory, aPart(0) & ".sql")
+                If File.Exists(sScript) Then
+                    Using oData = Open(Path.Combine(m_sDataDirectory, aPart(2)))
+                        Execute(oData, File.ReadAllText(sScript))
+                    End Using
+                End If
             Next
         End Using
     End Sub
@@ -246,6 +253,14 @@ Public Class Engine
                                 oReader.GetValues(aValue)
                                 oResult.Rows.Add(aValue)
                             End While
+                            ' an expression (COUNT(*), a number literal) has no declared type: int as in SQL Server
+                            For i = 0 To oReader.FieldCount - 1
+                                Dim c = i
+                                If oReader.GetDataTypeName(i) = "" AndAlso oResult.Columns(i).Type Is GetType(Long) AndAlso _
+                                   oResult.Rows.TrueForAll(Function(a) IsDBNull(a(c)) OrElse (CLng(a(c)) >= Integer.MinValue AndAlso CLng(a(c)) <= Integer.MaxValue)) Then
+                                    oResult.Columns(i).Type = GetType(Integer)
+                                End If
+                            Next
                         Else
                             oResult.RowCount = oReader.RecordsAffected
                         End If
