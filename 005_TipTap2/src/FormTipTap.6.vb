@@ -456,7 +456,7 @@ OUT_EXIT:
 			' With fewer than ten entries, none of the Alt+digit shortcuts work, not even for
 			' existing entries.
 			If g_Configuration.SpeedDialList.Count >= 10 Then
-				Select Case e.KeyValue
+				Select Case e.KeyCode
 					Case Keys.D0
 						DoCommandSpeedDial(g_Configuration.SpeedDialList(0))
 					Case Keys.D1
