@@ -41,8 +41,12 @@ int SetForegroundWindow(intptr_t hwnd) {
     Display *d = display();
     if (!d || !hwnd) return 0;
     Window w = toplevel(d, (Window)hwnd);
+    XWindowAttributes a;
     XMapRaised(d, w);
-    XSetInputFocus(d, (Window)hwnd, RevertToParent, CurrentTime);
+    XSync(d, False);
+    /* Focus only a window that is shown: a window still being restored would refuse it. */
+    if (XGetWindowAttributes(d, (Window)hwnd, &a) && a.map_state == IsViewable)
+        XSetInputFocus(d, (Window)hwnd, RevertToParent, CurrentTime);
     XFlush(d);
     return 1;
 }

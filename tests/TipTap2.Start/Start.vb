@@ -1,9 +1,10 @@
 ' Starts TipTap2 behind its licence check, for tries: the steps ModuleMain.Main takes before
 ' RegistrationIsOK (culture, single instance, globals, splash screen), then
 ' New TipTapApplication().Run(args) as Main calls it. TipTap2.exe itself keeps its licence check.
-' Company and product are TipTap2's, so the configuration is the same %APPDATA%\DalraRel\TipTap2.
+' Company, product and version are TipTap2's, so the configuration is the same %APPDATA%\DalraRel\TipTap2.
 <Assembly: System.Reflection.AssemblyCompany("DalraRel")>
 <Assembly: System.Reflection.AssemblyProduct("TipTap2")>
+<Assembly: System.Reflection.AssemblyVersion("2.0.0.0")>
 
 Module Start
 
