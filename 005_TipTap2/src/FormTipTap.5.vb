@@ -133,14 +133,14 @@ Partial Public Class FormTipTap
 
 	Private Sub DoCommandResetTipTap()
 		' Only an empty data-source list plus a Yes answer leads back into configuration. Every
-		' other case closes the form with DialogResult.Abort.
+		' other case closes the form with DialogResult.Retry, so TipTapApplication reloads.
 		If g_Configuration.DataSourceList.Count = 0 AndAlso _
 						MsgBox(g_Res.GetText(GlobalRes.Text.NoDatatSourceForSearchCacheDefined) & vbCrLf & _
 						g_Res.GetText(GlobalRes.Text.DoYouWantToAddDataSources), _
 						MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 			Me.DoCommandEditConfiguration(ConfigurationTab.SearchCache)
 		Else
-			Me.DialogResult = Windows.Forms.DialogResult.Abort
+			Me.DialogResult = Windows.Forms.DialogResult.Retry
 			Me.Close()
 		End If
 	End Sub

@@ -179,7 +179,7 @@ Public Class ACTLinkTests
         Assert.Equal(dStart.AddMinutes(3), oHistory.EndTime)
     End Sub
 
-    Private Shared Function OtherHostRuns() As Boolean
+    Friend Shared Function OtherHostRuns() As Boolean
         For Each sDir As String In Directory.GetDirectories("/proc")
             Try
                 If File.ReadAllText(sDir & "/cmdline").Contains("ActSage.exe") Then Return True
