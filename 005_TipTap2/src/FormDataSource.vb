@@ -39,6 +39,13 @@ Public Class FormDataSource
 
     End Sub
 
+    Private Sub FormDataSource_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Mono: the designer's SetError calls put an error window beside each control, and Mono's
+        ' scaling of the form before Load moved those windows a second time, out of sight. A fresh
+        ' provider (same icon) makes a window only on an error, where it belongs.
+        ErrorProvider = New System.Windows.Forms.ErrorProvider(Me) With {.Icon = ErrorProvider.Icon}
+    End Sub
+
     Private Sub FormDataSource_Closing(ByVal sender As Object, _
                                        ByVal e As System.ComponentModel.CancelEventArgs) _
                                        Handles Me.Closing

@@ -477,16 +477,19 @@ Partial Public Class FormTipTap
 
     Private Sub mnuEditConfigration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditConfigration.Click
 
+      ' The dialog opens once the click is done: under Mono a list's context menu runs inside the
+      ' list's mouse handling, which would go on in the form that a reset after the dialog closed.
+      Dim oEdit As New Action(Of Configuration.ConfigurationTab)(AddressOf Me.DoCommandEditConfiguration)
       Select Case Me.GetCurrentListViewType()
 
         Case ListViewType.CallHistory
-          Me.DoCommandEditConfiguration(Configuration.ConfigurationTab.Form)
+          Me.BeginInvoke(oEdit, Configuration.ConfigurationTab.Form)
 
         Case ListViewType.SearchCache
-          Me.DoCommandEditConfiguration(Configuration.ConfigurationTab.SearchCache)
+          Me.BeginInvoke(oEdit, Configuration.ConfigurationTab.SearchCache)
 
         Case Else
-          Me.DoCommandEditConfiguration(Configuration.ConfigurationTab.Form)
+          Me.BeginInvoke(oEdit, Configuration.ConfigurationTab.Form)
 
       End Select
 
@@ -494,9 +497,10 @@ Partial Public Class FormTipTap
 
     Private Sub mnuResetSearchCache_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuResetSearchCache.Click
 
-      ' Reset and refresh both close the form with Retry, so the caller cannot tell them apart.
+      ' Reset and refresh both close the form with Retry, so the caller cannot tell them apart; both
+      ' once the menu's click is done (see mnuEditConfigration_Click).
       Me.DialogResult = Windows.Forms.DialogResult.Retry
-      Me.Close()
+      Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
 
     End Sub
 
@@ -515,7 +519,7 @@ Partial Public Class FormTipTap
     Private Sub mnuRefreshSearchCache_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefreshSearchCache.Click
 
       Me.DialogResult = Windows.Forms.DialogResult.Retry
-      Me.Close()
+      Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
 
     End Sub
 
@@ -871,7 +875,8 @@ Partial Public Class FormTipTap
           MsgBox(g_Res.GetText(GlobalRes.Text.txtUnknownCommand, sCommand))
 
       End Select
-      Me.PrintStatus(String.Empty)
+      ' Not after a reset closed the form: Mono's DoEvents would swallow the end of its message loop.
+      If Not Me.IsDisposed Then Me.PrintStatus(String.Empty)
     End Sub
 
 #End Region

@@ -75,15 +75,21 @@ Public Class SingletonController
                 Exit Sub
             End Try
             Dim sArgs() As String = If(sText = "", New String() {}, sText.Split(ControlChars.NullChar))
-            Dim oForm As Form = MainForm()
-            If Not oForm Is Nothing Then oForm.BeginInvoke(s_Callback, New Object() {sArgs})
+            ' Without an open main window (during a reload) the command is dropped; one that closes
+            ' between the check and the call drops it too, and the program runs on.
+            Try
+                Dim oForm As Form = MainForm()
+                If Not oForm Is Nothing Then oForm.BeginInvoke(s_Callback, New Object() {sArgs})
+            Catch ex As InvalidOperationException
+            End Try
         Loop
     End Sub
 
-    ''' <summary>The open main window, Nothing while it is not there.</summary>
+    ''' <summary>The open main window with its handle, Nothing while it is not there. Mono lists a form
+    ''' again whenever it is activated, also once it has closed, so a form without handle is skipped.</summary>
     Private Shared Function MainForm() As FormTipTap
         For Each oForm As Form In Application.OpenForms
-            If TypeOf oForm Is FormTipTap Then Return CType(oForm, FormTipTap)
+            If TypeOf oForm Is FormTipTap AndAlso oForm.IsHandleCreated Then Return CType(oForm, FormTipTap)
         Next
         Return Nothing
     End Function

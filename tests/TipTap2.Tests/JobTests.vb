@@ -121,6 +121,24 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub ResetCommandOfASecondStartReloadsTipTap()
+        App.NewConfiguration(True)
+        Dim bReloaded As Boolean
+        App.Run(New String() {}, Sub(oForm)
+            ' As the first instance runs a second start's "rtt": no data source, the question is
+            ' declined, the window closes with Retry and TipTapApplication loads again.
+            ModuleMain.MainRemote(New String() {"rtt"})
+            Assert.True(oForm.IsDisposed)
+            App.DialogHandlers(GetType(FormTipTap)) = Sub(f)
+                                                          bReloaded = f IsNot oForm
+                                                          f.Close()
+                                                      End Sub
+        End Sub)
+        Assert.True(bReloaded)
+        Assert.Contains(App.Messages, Function(s) s.Contains("Datenquelle"))
+    End Sub
+
+    <Fact>
     Public Sub DialDialogTakesTheNumberFromTheClipboard()
         App.NewConfiguration(True)
         Dim iLog As Integer = App.LineLog.Length

@@ -552,6 +552,13 @@ Namespace Configuration
             txb = Nothing
         End Sub
 
+        Private Sub FormConfiguration_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+            ' Mono: the designer's SetError calls (and SetConfigurationValues') put an error window
+            ' beside each control, and Mono's scaling of the form before Load moved those windows a
+            ' second time, out of sight. A fresh provider (same icon) makes a window only on an error.
+            ErrorProvider = New System.Windows.Forms.ErrorProvider(Me) With {.Icon = ErrorProvider.Icon}
+        End Sub
+
         Private Sub FormConfiguration_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
             'Validation of fields-------------------------------------------------
             TimerClipboard.Enabled = False
