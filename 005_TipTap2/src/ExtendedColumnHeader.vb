@@ -1,12 +1,11 @@
 ''' <summary>
 ''' Spaltenkopf mit Datentyp (für die Sortierung) und Sortierrichtung. ImageIndex is the header
-''' image of the sort direction (0 none, 1 ascending, 2 descending) in the image list assigned with
-''' AssignImageListToColumnHeader; only one column of a list view is sorted at a time.
+''' image of the sort direction (0 none, 1 ascending, 2 descending); only one column of a list view
+''' is sorted at a time.
 ''' </summary>
 Public Class ExtendedColumnHeader
     Inherits ColumnHeader
 
-    Private Shared ReadOnly s_ImageLists As New Dictionary(Of ListView, ImageList)
     Private m_DataType As DbType = DbType.String
     Private m_Sorting As SortOrder = SortOrder.None
 
@@ -44,9 +43,9 @@ Public Class ExtendedColumnHeader
         End Get
     End Property
 
-    ''' <summary>The image list whose images ImageIndex names for the headers of ListView.</summary>
+    ''' <summary>The image list whose images ImageIndex names for the headers of ListView. Nothing
+    ''' draws them here (ImageIndex shadows the header's own), so the list is not kept.</summary>
     Public Sub AssignImageListToColumnHeader(ByVal ListView As ListView, ByVal ImageList As ImageList)
-        s_ImageLists(ListView) = ImageList
     End Sub
 
 End Class

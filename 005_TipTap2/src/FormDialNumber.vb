@@ -10,11 +10,7 @@ Public Class FormDialNumber
     Friend WithEvents btnOK As Button
     Friend WithEvents btnCancel As Button
 
-    Private m_Tapi As TapiManager
-    Private m_oCallItem As CallHistoryItem
-
     Public Sub New(ByVal Tapi As TapiManager)
-        m_Tapi = Tapi
         lbNumber = New Label With {.Text = "Nummer:", .Location = New Point(12, 15), .AutoSize = True}
         txbNumbers = New TextBox With {.Location = New Point(80, 12), .Width = 200}
         btnOK = New Button With {.Text = "Wählen", .DialogResult = DialogResult.OK, .Location = New Point(124, 45)}
@@ -31,9 +27,9 @@ Public Class FormDialNumber
         Controls.AddRange(New Control() {lbNumber, txbNumbers, btnOK, btnCancel})
     End Sub
 
-    ''' <summary>Sets the call the dialog belongs to (may be Nothing) and the number shown.</summary>
+    ''' <summary>Shows Number; the call it belongs to (may be Nothing) and the TAPI manager given to
+    ''' New are not needed by the dialog itself.</summary>
     Public Sub Init(ByVal oCallItem As CallHistoryItem, ByVal Number As String)
-        m_oCallItem = oCallItem
         txbNumbers.Text = Number
         txbNumbers.SelectAll()
     End Sub

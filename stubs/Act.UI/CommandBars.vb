@@ -156,13 +156,11 @@ Namespace Act.UI.Core
     Public Class CommandBarButton
         Inherits CommandBarControl
         Private ReadOnly m_Handler As EventHandler
-        Private ReadOnly m_ImageKey As String
 
         Public Sub New(ByVal text As String, ByVal toolTip As String, ByVal handler As EventHandler, ByVal urn As String, ByVal imageKey As String)
             MyBase.New(text, urn)
             Me.ToolTip = toolTip
             m_Handler = handler
-            m_ImageKey = imageKey
         End Sub
 
         Public Overrides Sub PerformClick()

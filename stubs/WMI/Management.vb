@@ -9,10 +9,9 @@ Imports System.Text.RegularExpressions
 Public Class ConnectionOptions
 End Class
 
+''' <summary>Only this machine's processes are answered: the path is not needed.</summary>
 Public Class ManagementScope
-    Private ReadOnly m_sPath As String
     Public Sub New(ByVal Path As String, ByVal Options As ConnectionOptions)
-        m_sPath = Path
     End Sub
 End Class
 
