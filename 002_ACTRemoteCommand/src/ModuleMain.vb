@@ -67,6 +67,7 @@ Module ModuleMain
 
         ' Folders are probed in the order they were added and the first existing file wins; an
         ' empty entry ends the search with Nothing.
+        If m_aExtraResolveFolders Is Nothing Then Return Nothing
         For i = 0 To m_aExtraResolveFolders.Length - 1
             sCurrentFolderName = m_aExtraResolveFolders(i)
             If sCurrentFolderName.Length = 0 Then
@@ -118,6 +119,8 @@ Module ModuleMain
 
     <STAThread()> _
     Public Sub Main(ByVal Args() As String)
+        MainDomain = AppDomain.CurrentDomain
+        InitExtraResolveFolders()
         ' Set before FormStatus is created, so its status texts are looked up in that culture.
         Thread.CurrentThread.CurrentUICulture = GetInstalledCulture()
         Dim frmS As New FormStatus(Args)
