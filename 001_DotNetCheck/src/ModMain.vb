@@ -428,7 +428,9 @@ Module ModMain
     expository = Registry.LocalMachine.OpenSubKey(registerPath)
     If (expository Is Nothing = False) Then
       'übergebene Registry war korrekt geöffnet worden und nicht Nothing
-      Return CType(expository.GetValue(iniEntrylabel, ""), String)
+      Dim sInstallPath As String = CType(expository.GetValue(iniEntrylabel, ""), String)
+      expository.Close()
+      Return sInstallPath
     End If
 
     Return ""

@@ -54,7 +54,9 @@ Public Class ACTApplication
         key = Registry.LocalMachine.OpenSubKey(cACTInstallationRegKey)
 
         If Not key Is Nothing Then
-            Return CType(key.GetValue(cACTInstallationRegValue, ""), String)
+            Dim sFolder As String = CType(key.GetValue(cACTInstallationRegValue, ""), String)
+            key.Close()
+            Return sFolder
         End If
 
         Return ""
@@ -678,7 +680,9 @@ Public Class ACTApplication
         key = Registry.CurrentUser.OpenSubKey(sKey)
 
         If Not key Is Nothing Then
-            Return CType(key.GetValue(sValue, ""), String)
+            Dim sURL As String = CType(key.GetValue(sValue, ""), String)
+            key.Close()
+            Return sURL
         End If
 
         Return ""

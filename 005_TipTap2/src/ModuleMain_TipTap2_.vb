@@ -227,6 +227,7 @@ Module ModuleMain
             reg = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(sRegPathInstalledLanguage, False)
             If Not reg Is Nothing Then
                 sInstalledUICulture = CStr(reg.GetValue(sRegnameInstalledLanguage, String.Empty))
+                reg.Close()
                 If sInstalledUICulture <> String.Empty Then
                     Select Case sInstalledUICulture.ToLower
                         Case "en", "en-us", "en-uk", "english", "en-ie"

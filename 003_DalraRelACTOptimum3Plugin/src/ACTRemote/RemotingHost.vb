@@ -146,6 +146,7 @@ RemotingObjectCloseup:
     Try
       oRegKey = Registry.CurrentUser.CreateSubKey(sRegKey)
       oRegKey.SetValue(sRegValueRemotingURL, m_sRemotingURL)
+      oRegKey.Close()
     Catch ex As Exception
       'Die Methode SetError hat Sicherheitsnetzabfragen. Der übergebene Wert
       'wird nur in [Me.MessageText] übernommen, wenn [Me.ErrorOccured] = False
@@ -265,7 +266,9 @@ RemotingObjectCloseup:
     Dim sRegValue As String = sRegValueRemotingURL
     oRegKey = Registry.CurrentUser.OpenSubKey(sRegKey)
     If Not oRegKey Is Nothing Then
-      Return oRegKey.GetValue(sRegValue, "")
+      Dim sValue As String = oRegKey.GetValue(sRegValue, "")
+      oRegKey.Close()
+      Return sValue
     Else
       Return ""
     End If
