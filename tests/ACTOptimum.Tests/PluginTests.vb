@@ -71,6 +71,11 @@ Public Class PluginTests
             Assert.NotEqual("", s.checkSettings())
             Host.Find(Of TextBox)(form, "txtACTRemotePort").Text = "1000"
             Assert.Equal("", s.checkSettings())
+            Host.Find(Of TextBox)(form, "txtACTRemotePort").Text = ""
+            Assert.NotEqual("", s.checkSettings())
+            Host.Find(Of RadioButton)(form, "optACTRemoteConnectionStandard").Checked = True
+            s.saveConfig()
+            Assert.False(h.Plugin.m_Configuration.conf_ACTRemote.bCustomPort)
         End Using
     End Sub
 

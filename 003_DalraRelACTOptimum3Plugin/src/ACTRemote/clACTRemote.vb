@@ -167,8 +167,11 @@ Namespace ACTRemote
             'ACTRemote speichern
             Me.m_configuration.conf_ACTRemote.bCustomPort = Me.m_configForm.optACTRemoteConnectionCustom.Checked
             ' The port text is stored even when the standard option is chosen, so a custom value
-            ' survives switching back. The text is converted implicitly to Integer.
-            Me.m_configuration.conf_ACTRemote.lCustomPort = Me.m_configForm.txtACTRemotePort.Text
+            ' survives switching back. The text is stored only if it parses as an Integer.
+            Dim lPort As Integer
+            If Integer.TryParse(Me.m_configForm.txtACTRemotePort.Text, lPort) Then
+                Me.m_configuration.conf_ACTRemote.lCustomPort = lPort
+            End If
         End Sub
 
         Public Sub refreshControls()
@@ -206,9 +209,10 @@ Namespace ACTRemote
 
         Public Overrides Function checkSettings() As String
             If Me.m_configForm.optACTRemoteConnectionCustom.Checked Then
-                ' The text is converted implicitly to Integer here. An empty string means the
-                ' settings are valid.
-                If Me.checkPort(Me.m_configForm.txtACTRemotePort.Text) Then
+                ' Text that does not parse as an Integer is reported as out of range. An empty
+                ' string means the settings are valid.
+                Dim lPort As Integer
+                If Integer.TryParse(Me.m_configForm.txtACTRemotePort.Text, lPort) AndAlso Me.checkPort(lPort) Then
                     Return ""
                 Else
                     Return "ACTRemote" & vbCrLf & _
