@@ -145,6 +145,8 @@ Public Class clACTReplace2
 
       m_ACTApp.AddOwnedForm(frmACTReplace)
       frmACTReplace.ShowDialog(m_ACTApp)
+      m_ACTApp.RemoveOwnedForm(frmACTReplace)
+      frmACTReplace.Dispose()
 
     Catch ex As Exception
       'In einer Produktivversion wollen wir eigentlich nicht, dass unserer Kunden soviel über unser Programm
