@@ -183,6 +183,7 @@ Public Class ModuleTests
             Assert.Equal("neu", f.myReplace("", "{0}", "neu", True))
             Assert.Equal("rot;gelb;grün", f.myReplace("rot; Blau ;;grün", "blau", "gelb", False, ";"))
             Assert.Equal("rot;grün", f.myReplace("rot;blau;grün", "blau", "", False, ";"))
+            Assert.Equal("", f.myReplace("blau", "blau", "", False, ";"))
             Assert.Equal("rot;blau", f.myReplace("rot;blau", "Blau", "gelb", True, ";"))
         End Using
     End Sub

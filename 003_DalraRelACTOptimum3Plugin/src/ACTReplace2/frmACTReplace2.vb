@@ -178,7 +178,7 @@ GefundenFeld:
                         oCriteriatUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
                         ctContactList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriatUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
                     ElseIf optCompleteList.Checked And cbSuchen.Text = "{0}" Then
-                        ctContactList = m_ACTApp.ActFramework.Contacts.GetContacts(m_ACTApp.ApplicationState.CurrentContactList.SortCriteria)
+                        ctContactList = m_ACTApp.ActFramework.Contacts.GetContacts(If(m_ACTApp.ApplicationState.CurrentContactList Is Nothing, Nothing, m_ACTApp.ApplicationState.CurrentContactList.SortCriteria))
                     End If
 
                     replaceField(ctContactList, fdField, cbSuchen.Text, cbErsetzen.Text, chkCaseSensitiv.Checked, chkSeparator.Checked, txtSeparator.Text)
@@ -193,7 +193,7 @@ GefundenFeld:
                         oCriteriatUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
                         ctGroupList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriatUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
                     ElseIf optCompleteList.Checked And cbSuchen.Text = "{0}" Then
-                        ctGroupList = m_ACTApp.ActFramework.Groups.GetGroups(m_ACTApp.ApplicationState.CurrentGroupList.SortCriteria)
+                        ctGroupList = m_ACTApp.ActFramework.Groups.GetGroups(If(m_ACTApp.ApplicationState.CurrentGroupList Is Nothing, Nothing, m_ACTApp.ApplicationState.CurrentGroupList.SortCriteria))
                     End If
 
                     replaceField(ctGroupList, fdField, cbSuchen.Text, cbErsetzen.Text, chkCaseSensitiv.Checked, chkSeparator.Checked, txtSeparator.Text)
@@ -208,7 +208,7 @@ GefundenFeld:
                         oCriteriatUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
                         ctCompanyList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriatUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
                     ElseIf optCompleteList.Checked And cbSuchen.Text = "{0}" Then
-                        ctCompanyList = m_ACTApp.ActFramework.Companies.GetCompanies(m_ACTApp.ApplicationState.CurrentCompanyList.SortCriteria)
+                        ctCompanyList = m_ACTApp.ActFramework.Companies.GetCompanies(If(m_ACTApp.ApplicationState.CurrentCompanyList Is Nothing, Nothing, m_ACTApp.ApplicationState.CurrentCompanyList.SortCriteria))
                     End If
 
                     replaceField(ctCompanyList, fdField, cbSuchen.Text, cbErsetzen.Text, chkCaseSensitiv.Checked, chkSeparator.Checked, txtSeparator.Text)
@@ -314,6 +314,8 @@ GefundenFeld:
                         sNewACTString = myReplace(sOldACTString, sOldString, sNewString, bCaseSensitiv)
                     Else
                         sNewACTString = myReplace(sOldACTString, sOldString, sNewString, bCaseSensitiv, sSeparator)
+                        ' Without a replaced item only the formatting would change, so the record is left as it is.
+                        If sNewACTString = myReplace(sOldACTString, "", "", bCaseSensitiv, sSeparator) Then GoTo NichtErsetzt
                     End If
 
                     '//Daten zurückschreiben
@@ -346,6 +348,7 @@ GefundenFeld:
 
             End If
 
+NichtErsetzt:
             lblStatus.Text = iCountChanged.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
 
             ' The loop runs on the UI thread. Without DoEvents the Cancel button and Escape could
@@ -448,8 +451,9 @@ GefundenFeld:
             End If
         Next i
         ' Items emptied by the replacement are removed here together with items that were already
-        ' empty.
+        ' empty; with none left, removeItem gives Nothing and the field becomes empty.
         sTempListArray = ACTReplaceClass.removeItem(sTempListArray, "")
+        If sTempListArray Is Nothing Then Return ""
 
         '//Text wiederherstellen
         sReturn = ""
