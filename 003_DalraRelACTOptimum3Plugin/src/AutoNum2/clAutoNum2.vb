@@ -269,6 +269,8 @@ Public Class clAutoNum2
                         m_Configuration.lModusCompany = clConfigAutoNum2.enmAutoNumModus.AlleKontakte
                     End If
             End Select
+            Call DirectCast(m_ACTApp, System.Windows.Forms.Form).RemoveOwnedForm(frmAutoNum)
+            frmAutoNum.Dispose()
 
         Catch exAct As Exception
               ' Any failure while building or showing the form ends up here as a message box, and
