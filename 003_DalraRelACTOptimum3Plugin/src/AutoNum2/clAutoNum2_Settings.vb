@@ -259,6 +259,11 @@ Public Class clAutoNum2Settings
             Status.ShowDialog(m_configForm)
         Catch ex As Exception
             MsgBox("Fehler bei der Methode cmdAnpassenContact_Clicked!" & vbNewLine & vbNewLine & ex.Message)
+        Finally
+            If Status IsNot Nothing Then
+                m_configForm.RemoveOwnedForm(Status)
+                Status.Dispose()
+            End If
         End Try
     End Sub
     Public Sub cmdAnpassenGroup_Clicked()
@@ -271,6 +276,11 @@ Public Class clAutoNum2Settings
             Status.ShowDialog(m_configForm)
         Catch ex As Exception
             MsgBox("Fehler bei der Methode cmdAnpassenGroup_Clicked!" & vbNewLine & vbNewLine & ex.Message)
+        Finally
+            If Status IsNot Nothing Then
+                m_configForm.RemoveOwnedForm(Status)
+                Status.Dispose()
+            End If
         End Try
     End Sub
     Public Sub cmdAnpassenCompany_Clicked()
@@ -283,6 +293,11 @@ Public Class clAutoNum2Settings
             Status.ShowDialog(m_configForm)
         Catch ex As Exception
             MsgBox("Fehler bei der Methode cmdAnpassenCompany_Clicked!" & vbNewLine & vbNewLine & ex.Message)
+        Finally
+            If Status IsNot Nothing Then
+                m_configForm.RemoveOwnedForm(Status)
+                Status.Dispose()
+            End If
         End Try
     End Sub
     Public Sub anpassen(ByVal lRegion As clPlugin.enmRegion, ByVal Status1 As frmStatusAutoNum2)
