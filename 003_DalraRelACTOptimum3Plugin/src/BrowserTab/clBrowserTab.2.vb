@@ -195,10 +195,10 @@ Public Class clBrowserTabSettings
             Dim oListViewItemTemp As System.Windows.Forms.ListViewItem = CType(ListView.Items(i - 1).Clone, System.Windows.Forms.ListViewItem)
             Dim oFTPSetting As clTabPageSetting = TabPageSettingTemp(i)
             Dim oFTPSettingTemp As clTabPageSetting = TabPageSettingTemp(i - 1)
-            ListView.Items(i) = oListViewItemTemp
-            ListView.Items(i - 1) = oListViewItem
             TabPageSettingTemp(i) = oFTPSettingTemp
             TabPageSettingTemp(i - 1) = oFTPSetting
+            ListView.Items(i) = oListViewItemTemp
+            ListView.Items(i - 1) = oListViewItem
             ' Selecting the moved row keeps it selected, so repeated clicks keep moving the same
             ' entry.
             ListView.Items(i - 1).Selected = True
@@ -233,10 +233,10 @@ Public Class clBrowserTabSettings
             Dim oListViewItemTemp As System.Windows.Forms.ListViewItem = CType(ListView.Items(i + 1).Clone, System.Windows.Forms.ListViewItem)
             Dim oFTPSetting As clTabPageSetting = TabPageSettingTemp(i)
             Dim oFTPSettingTemp As clTabPageSetting = TabPageSettingTemp(i + 1)
-            ListView.Items(i) = oListViewItemTemp
-            ListView.Items(i + 1) = oListViewItem
             TabPageSettingTemp(i) = oFTPSettingTemp
             TabPageSettingTemp(i + 1) = oFTPSetting
+            ListView.Items(i) = oListViewItemTemp
+            ListView.Items(i + 1) = oListViewItem
             ListView.Items(i + 1).Selected = True
         End If
     End Sub
