@@ -300,7 +300,7 @@ Public Class ModuleTests
             Dim c As BrowserTab.clConfigBrowserTab = h.Plugin.m_Configuration.conf_BrowserTab
             c.TabPageSettingsContact = {Tab("Karte", "http://127.0.0.1/karte?ort={!ACT8.Kontakt.Ort}&firma={!act8.Kontakt.Firma}", True)}
             c.TabPageSettingsGroup = {Tab("Gruppe", "http://127.0.0.1/g/{!ACT8.Gruppe.Gruppe}", False)}
-            c.TabPageSettingsCompany = {Tab("Firma", "http://127.0.0.1/f?u={!ACT8.Firma.Umsatz}", False)}
+            c.TabPageSettingsCompany = {Tab("Firma", "http://127.0.0.1/f?u={!ACT8.Firma.Umsatz}&n={!ACT8.Firma}&p={!", False)}
             h.App.Show()
             h.Plugin.piBrowserTab.enable()
             h.App.UIContactManager.ShowDetailView()
@@ -311,8 +311,13 @@ Public Class ModuleTests
 
             h.App.UIGroupManager.ShowDetailView()
             Assert.Equal("http://127.0.0.1/g/Kunden Süd", Browser(h, "Gruppe").LocationURL)
+            Dim newsletter As Act.Framework.Groups.Group = h.App.ActFramework.Groups.GetGroups(Nothing).Cast(Of Act.Framework.Groups.Group).Single(Function(g) g.DisplayText = "Newsletter")
+            h.App.ActFramework.Groups.GetGroupFieldDescriptor("GROUPNAME", True).SetValue(newsletter, "{!ACT8.Gruppe.Gruppe}")
+            h.App.ApplicationState.CurrentGroup = newsletter
+            Assert.Equal("http://127.0.0.1/g/{!ACT8.Gruppe.Gruppe}", Browser(h, "Gruppe").LocationURL)
             h.App.UICompanyManager.ShowDetailView()
             Assert.Contains("""Umsatz"" ist unbekannt", Browser(h, "Firma").DisplayedText)
+            Assert.Contains("""ACT8.Firma""", Browser(h, "Firma").DisplayedText)
             h.Plugin.piBrowserTab.disable()
             Assert.DoesNotContain("Firma", CType(h.App.CurrentView, Act.UI.RecordDetailView).TabArea.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
         End Using

@@ -633,16 +633,18 @@ Public Class clBrowserTab
         If sURL Is Nothing Then Return Nothing
 
         Dim sActualURL As String = sURL
+        Dim lSearchPos As Integer = 0
         ' Line breaks in the configured URL are dropped before the placeholders are parsed, so a
         ' placeholder split across lines still matches.
         sActualURL = sActualURL.Replace(ControlChars.CrLf, "")
-        ' Each pass replaces the first remaining "{!...}" and then searches again from the start.
+        ' Each pass replaces the first remaining "{!...}" and then searches again after the inserted value.
         ' For "...?q={!ACT8.Contact.City}&r=1" the parts are "...?q=", "ACT8.Contact.City" and
         ' "&r=1".
         While True
-            lStartPos = sActualURL.IndexOf(sURLStartTag)
+            lStartPos = sActualURL.IndexOf(sURLStartTag, lSearchPos)
             If lStartPos = -1 Then Exit While
             lEndPos = sActualURL.IndexOf(sURLEndTag, lStartPos)
+            If lEndPos = -1 Then Exit While
             sStart = sActualURL.Substring(0, lStartPos)
             sMiddle = sActualURL.Substring(lStartPos + sURLStartTag.Length, lEndPos - (lStartPos + sURLStartTag.Length))
             sEnd = sActualURL.Substring(lEndPos + sURLEndTag.Length, sActualURL.Length - (lEndPos + sURLEndTag.Length))
@@ -652,6 +654,7 @@ Public Class clBrowserTab
             Else
                 sActualURL = sStart + convertToUTF8(getFieldValue(sMiddle)) + sEnd
             End If
+            lSearchPos = sActualURL.Length - sEnd.Length
 
         End While
 
@@ -668,6 +671,12 @@ Public Class clBrowserTab
         ' first part must be ACT7 or ACT8 and the second names the record kind, both matched
         ' without regard to case.
         Dim aFieldPartsOfPath() As String = sFieldPath.Split(New Char() {"."c}, 3)
+        If aFieldPartsOfPath.Length < 3 Then
+            ReDim Preserve aFieldPartsOfPath(2)
+            For lPartIndex As Integer = 1 To 2
+                If aFieldPartsOfPath(lPartIndex) Is Nothing Then aFieldPartsOfPath(lPartIndex) = ""
+            Next
+        End If
         Dim sAnmeldeseite As String = aFieldPartsOfPath(0).ToUpper
         Select Case sAnmeldeseite
             Case "ACT7", "ACT8"
@@ -834,9 +843,12 @@ Public Class clBrowserTab
 
     Public Sub OnLoad()
         Try
+            RemoveHandler m_ACTApp.CurrentViewChanged, AddressOf actApp_CurrentViewChanged
             AddHandler m_ACTApp.CurrentViewChanged, AddressOf actApp_CurrentViewChanged
 
+            RemoveHandler m_ACTApp.ApplicationState.LayoutChanged, AddressOf ApplicationState_LayoutChanged
             AddHandler m_ACTApp.ApplicationState.LayoutChanged, AddressOf ApplicationState_LayoutChanged
+            RemoveHandler m_ACTApp.ApplicationState.LayoutLoaded, AddressOf ApplicationState_LayoutLoaded
             AddHandler m_ACTApp.ApplicationState.LayoutLoaded, AddressOf ApplicationState_LayoutLoaded
         Catch exp As Exception
             ' appState might be nothing at this moment!
