@@ -81,7 +81,7 @@ Namespace SchnellSuche5
 
         Private Sub mnuSchnellSuche_Clicked(ByVal sender As Object, ByVal e As System.EventArgs)
             Try
-                Dim frmSchnellSuche5 As New frmSchnellSuche5
+                Using frmSchnellSuche5 As New frmSchnellSuche5
                 Dim lRet As Integer, lZähler As Integer, lZähler2 As Integer
                 '---der Initialisierung übergeben
                 With frmSchnellSuche5
@@ -171,6 +171,7 @@ Namespace SchnellSuche5
                     '-----------------Formular starten----------------
                     m_ACTApp.AddOwnedForm(frmSchnellSuche5)
                     .ShowDialog(m_ACTApp)
+                    m_ACTApp.RemoveOwnedForm(frmSchnellSuche5)
                     ' The dialog is modal, so DialogResult is read only after it closes. lRet is
                     ' reused below for the lookup result.
                     lRet = .DialogResult
@@ -356,6 +357,7 @@ Namespace SchnellSuche5
                     End If
 
                 End With
+                End Using
             Catch ex As Exception
                 ' Any exception while building the dialog or running the lookup ends here, so
                 ' nothing is changed in the contact list.
