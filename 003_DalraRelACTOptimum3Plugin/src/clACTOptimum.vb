@@ -495,6 +495,8 @@ Partial Public Class clACTOptimum
                 m_ACTApp.AddOwnedForm(FInfo)
                 ' Owned by the Act! window so the dialog stays in front of it.
                 result = .ShowDialog(m_ACTApp)
+                m_ACTApp.RemoveOwnedForm(FInfo)
+                FInfo.Dispose()
                 If result = DialogResult.Retry Then
                     m_Registration.RegistrierungEingeben()
                     ' After registration the dialog is reopened by a recursive call. Each
@@ -672,6 +674,7 @@ Partial Public Class clACTOptimum
                         configACTRemoteSettings.loadConfig()
 
                         m_ACTApp.AddOwnedForm(configDialog)
+                        Try
                         Select Case configDialog.ShowDialog(m_ACTApp)
                             Case DialogResult.OK
                                 ' The size is stored and used the next time the dialog opens.
@@ -746,6 +749,10 @@ Partial Public Class clACTOptimum
                             Case Else
                                 Exit Sub
                         End Select
+                        Finally
+                            m_ACTApp.RemoveOwnedForm(configDialog)
+                            configDialog.Dispose()
+                        End Try
                     Loop
             End Select
         Catch ex As Exception
