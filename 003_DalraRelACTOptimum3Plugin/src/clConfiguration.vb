@@ -102,8 +102,10 @@ Imports System.Xml.Serialization
     Public Function checkConfigs() As Boolean
 
         ' A BrowserTab config that cannot be repaired is replaced by defaults.
+        checkConfigs = True
         If Not conf_BrowserTab.repairSettings Then
             conf_BrowserTab = New BrowserTab.clConfigBrowserTab()
+            checkConfigs = False
         End If
 
 
