@@ -48,8 +48,8 @@ Public Class clRoles
     End Sub
 
     ''' <summary>
-    ''' All three getRoleIndex overloads fall out of the loop and return 0, the Administrator
-    ''' index, when nothing matches.
+    ''' The Role and Guid overloads fall out of the loop and return 0, the Administrator
+    ''' index, when nothing matches; the name overload returns the Browse index.
     ''' </summary>
     Public Function getRoleIndex(ByVal role As Act.Framework.Roles.Role) As Integer
         Dim i As Integer
@@ -63,6 +63,7 @@ Public Class clRoles
         For i = 0 To roleList.Length - 1
             If roleName = roleList(i).Name Then Return i
         Next
+        Return roleList.Length - 1
     End Function
 
     Public Function getRoleIndex(ByVal roleGuid As System.Guid) As Integer
@@ -160,7 +161,7 @@ Public Class clRoles
     End Function
 
     ''' <summary>
-    ''' Roles are matched by Name, and a name with no match counts as Administrator. For
+    ''' Roles are matched by Name, and a name with no match counts as Browse. For
     ''' example, a Manager needing Standard gives 2 - 1 = 1, so the result is True.
     ''' </summary>
     Public Function checkRole(ByVal neededRole As Act.Framework.Roles.Role) As Boolean
