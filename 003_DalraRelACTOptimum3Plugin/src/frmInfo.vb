@@ -134,9 +134,13 @@ Public Class frmInfo
 
     Private Sub lvRegistrierung_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvRegistrierung.Click
         ' SubItems(1) is the value column added by PrintRegistrierung.
-        CopyTextToClipboard(lvRegistrierung.FocusedItem.SubItems(1).Text)
-        MsgBox("Der Wert '" & lvRegistrierung.FocusedItem.SubItems(1).Text & "' wurde in die Zwischen ablage" & _
-                    "kopiert.")
+        Try
+            CopyTextToClipboard(lvRegistrierung.FocusedItem.SubItems(1).Text)
+            MsgBox("Der Wert '" & lvRegistrierung.FocusedItem.SubItems(1).Text & "' wurde in die Zwischen ablage" & _
+                        "kopiert.")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
+        End Try
     End Sub
 
     Private Sub lvProgramDetails_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvProgramDetails.SelectedIndexChanged
@@ -148,13 +152,17 @@ Public Class frmInfo
     End Sub
 
     Private Sub lvProgramDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvProgramDetails.Click
-        CopyTextToClipboard(lvProgramDetails.FocusedItem.SubItems(1).Text)
-        MsgBox("Der Wert '" & lvProgramDetails.FocusedItem.SubItems(1).Text & "' wurde in die Zwischen ablagekopiert.")
+        Try
+            CopyTextToClipboard(lvProgramDetails.FocusedItem.SubItems(1).Text)
+            MsgBox("Der Wert '" & lvProgramDetails.FocusedItem.SubItems(1).Text & "' wurde in die Zwischen ablagekopiert.")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
+        End Try
     End Sub
 
     ''' <summary>
-    ''' Clipboard errors are ignored, so the callers' confirmation still appears when nothing was
-    ''' copied.
+    ''' Clipboard errors are passed on to the callers, which show them instead of the
+    ''' confirmation.
     ''' </summary>
     Private Sub CopyTextToClipboard(ByVal sText As String)
         Dim dt As New DataObject
@@ -163,6 +171,7 @@ Public Class frmInfo
             Clipboard.SetDataObject(dt)
         Catch ex As Exception
             '  Fehler bei Kopieren in die Zwischenablage
+            Throw
         End Try
 
     End Sub
@@ -209,7 +218,7 @@ Public Class frmInfo
                     sVersionSite = oBrowser.Match(i, "Version")
                     If oBrowser.HasAnError Then
                         MsgBox(oBrowser.ErrorMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
-                    ElseIf (sVersionSite = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString) Then
+                    ElseIf Not IsSiteVersionNewer(sVersionSite) Then
                         MsgBox("Diese Installation ist die aktuellste Version des Programmes.", MsgBoxStyle.Information Or MsgBoxStyle.OKOnly)
                     Else
                         If MsgBox(String.Format("Auf der Internetseite des Programmes gibt es eine neuere Version '{0}'.", sVersionSite) & vbCrLf & _
@@ -225,4 +234,12 @@ Public Class frmInfo
         End If
         Me.Cursor = Cursors.Default
     End Sub
+
+    Private Function IsSiteVersionNewer(ByVal sVersionSite As String) As Boolean
+        Try
+            Return New System.Version(sVersionSite).CompareTo(System.Reflection.Assembly.GetExecutingAssembly.GetName.Version) > 0
+        Catch ex As Exception
+            Return sVersionSite <> System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
+        End Try
+    End Function
 End Class
