@@ -79,6 +79,7 @@ Namespace Command
             If m_oDataReader Is Nothing Then
                 m_oErr.Add(ResCommand.ErrCouldNotGetStateOfDatabase, _
                             DatabaseName)
+                Exit Function
             End If
 
             Try
@@ -255,7 +256,7 @@ Namespace Command
                 ' Disconnect is only called when a connection is open.
                 If m_oACTSQL.IsConnected Then
                     m_oACTSQL.Disconnect()
-                    m_oACTSQL = Nothing
+                    m_oACTSQL = New SQLManager
                 End If
             End If
         End Sub
