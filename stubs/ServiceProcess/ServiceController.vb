@@ -5,6 +5,8 @@
 
 Namespace Global
     Public Class ServiceController
+        Inherits System.ComponentModel.Component
+
         Private ReadOnly m_sServiceName As String
 
         Public Sub New(ByVal Name As String)

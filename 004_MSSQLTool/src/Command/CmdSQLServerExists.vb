@@ -73,6 +73,7 @@ Namespace Command
                 ' not found" message.
                 m_oErr.Add(ex, ResCommand.ErrWhileGettingService, sServiceName)
                 m_oErr.Add(ResCommand.ErrCouldNotFindACTSQLServerInstanz)
+                oService.Dispose()
                 Exit Function
             End Try
             If oService.Status <> ServiceControllerStatus.Running Then
@@ -80,9 +81,11 @@ Namespace Command
                    sServiceName, _
                    oService.Status.ToString)
                 m_oErr.Add(ResCommand.ErrCouldNotFindACTSQLServerInstanz)
+                oService.Dispose()
                 Exit Function
             End If
 
+            oService.Dispose()
             PrintStatus(ResCommand.MsgSQLServerIsRunning)
             ACT7SQLServiceIsRunning = True
         End Function
