@@ -28,7 +28,7 @@ Public Class ACTApplication
     ''' WQL condition inserted into the Win32_Process query in GetProcesssID.
     ''' </summary>
     Private Const cACTProccessQueryCondition As String = "Name = ""act7.exe"" or Name = ""act8.exe"" or Name = ""act!.exe"" or Name = ""actsage.exe"""
-    Private Const cACTProccessNameList As String = "act7.exe,act8.exe,actsage.exe"
+    Private Const cACTProccessNameList As String = "act7.exe,act8.exe,act!.exe,actsage.exe"
 
     Private Const cACTInstallationRegKey As String = "SOFTWARE\ACT\Install"
     Private Const cACTInstallationRegValue As String = "InstallPath"
@@ -216,13 +216,13 @@ Public Class ACTApplication
 
             m_oACTApp.ShowContactList(GuidList)
 
+            BringToFront()
+
             ' The remote object reports failures through HasAnError rather than exceptions. The
-            ' window is still brought to front after such an error.
+            ' window is still brought to front when such an error occurred.
             If m_oACTApp.HasAnError Then
                 SetError(m_Res.GetText(ACTApplicationRes.Text.ErrorWhileCreatingContactList) & vbNewLine & m_oACTApp.LastErrorMessage)
             End If
-
-            BringToFront()
         Catch ex As Exception
             SetError(m_Res.GetText(ACTApplicationRes.Text.ErrorWhileCreatingContactList) & vbNewLine & ex.Message)
             Exit Sub
@@ -315,8 +315,7 @@ Public Class ACTApplication
     End Function
 
     ''' <summary>
-    ''' -1 means no remote object or no open database. After an exception Exit Function returns 0
-    ''' instead, which looks like a valid ID.
+    ''' -1 means no remote object, no open database or a failed remote call.
     ''' </summary>
     Public Function GetHistoryTypeID(ByVal Index As Integer) As Integer
         If Not CreateRemotingObject() Then
@@ -332,7 +331,7 @@ Public Class ACTApplication
             Return m_oACTApp.GetHistoryTypeID(Index)
         Catch ex As Exception
             SetError("GetHistoryTypeID" & vbNewLine & ex.Message)
-            Exit Function
+            Return -1
         End Try
     End Function
 
@@ -389,7 +388,7 @@ Public Class ACTApplication
             Return m_oACTApp.GetHistoryTypeActivityID(Index)
         Catch ex As Exception
             SetError("GetHistoryTypeActivityID" & vbNewLine & ex.Message)
-            Exit Function
+            Return -1
         End Try
     End Function
 
@@ -514,7 +513,7 @@ Public Class ACTApplication
         ' Fall back to the plain process list only when the WMI path reported an error. A WMI
         ' search that simply finds no matching process owned by this user returns 0 without an
         ' error, so the fallback does not run. GetResultFromWMIQuery returning Nothing shows a
-        ' message box but sets no error, so the fallback is skipped in that case too.
+        ' message box and sets the error, so the fallback runs in that case.
         If iID = 0 AndAlso HasAnError Then
             iID = GetProcesssIDSimple(cACTProccessNameList)
             If iID <> 0 Then
@@ -614,6 +613,7 @@ Public Class ACTApplication
             colMProcesses = objSearcher.Get()
         Catch ex As Exception
             MsgBox(String.Format("Es ist ein Fehler bei der WMI-Abfrage '{0}' aufgetreten.", WMIQuery) & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
+            SetError(String.Format("Es ist ein Fehler bei der WMI-Abfrage '{0}' aufgetreten.", WMIQuery) & vbNewLine & ex.Message)
             Return Nothing
         End Try
 
