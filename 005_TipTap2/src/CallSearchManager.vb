@@ -128,7 +128,7 @@ Public Class CallSearchManager
 
       iRecords += 1
       ' Progress is reported only every 100 rows.
-      If (iRecords Mod 100 = 0) Then
+      If (iRecords Mod 100 = 0) AndAlso (RecordCount >= 0) Then
         PrintStatus("", iRecords, RecordCount)
       End If
 
@@ -158,7 +158,7 @@ Public Class CallSearchManager
                   If (sValue.Length <= .MaxLength) Then
                     drNew(iDataTableColumn) = sValue
                   Else
-                    drNew(iDataTableColumn) = sValue.Substring(0, .MaxLength - 1)
+                    drNew(iDataTableColumn) = sValue.Substring(0, .MaxLength)
                   End If
                 End If
               Else
@@ -428,8 +428,8 @@ Public Class CallSearchManager
     ' Erst wenn 4 Buchstaben erreicht sind, beginnen m.E. schnelle suche )
     If (sValue.Length < 4) Then Exit Sub
 
-    ' Ersetzen durch Sql Wildcard
-    sValue = sValue.Replace("*", "\*")
+    ' A star is searched as a character: in a DataTable filter brackets escape it.
+    sValue = sValue.Replace("*", "[*]")
 
     ' Nummer abholen
     drResult = SelectLookupDataRows(sValue)
