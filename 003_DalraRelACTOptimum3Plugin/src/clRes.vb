@@ -181,7 +181,7 @@ icoACTReplace
    ''' <summary>
    ''' All GetText functions work alike. A missing key shows a message and yields the text
    ''' "ResourceText(key)". If the text has more placeholders than arg supplies, String.Format
-   ''' throws; the user sees a message and the function returns Nothing.
+   ''' throws; the user sees a message and the function returns the unformatted text.
    ''' </summary>
    Public Function GetTextURN(ByVal ResText As enmResTextURN, ByVal ParamArray arg() As String) As String
       Dim sResText As String = XStr(ResText)
@@ -189,6 +189,7 @@ icoACTReplace
          Return (String.Format(sResText, arg))
       Catch ex As Exception
          MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & ControlChars.NewLine & ControlChars.NewLine & ex.ToString)
+         Return sResText
       End Try
    End Function
 
@@ -198,6 +199,7 @@ icoACTReplace
          Return (String.Format(sResText, arg))
       Catch ex As Exception
          MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & ControlChars.NewLine & ControlChars.NewLine & ex.ToString)
+         Return sResText
       End Try
    End Function
 
@@ -207,6 +209,7 @@ icoACTReplace
          Return (String.Format(sResText, arg))
       Catch ex As Exception
          MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & ControlChars.NewLine & ControlChars.NewLine & ex.ToString)
+         Return sResText
       End Try
    End Function
 
@@ -216,6 +219,7 @@ icoACTReplace
          Return (String.Format(sResText, arg))
       Catch ex As Exception
          MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & ControlChars.NewLine & ControlChars.NewLine & ex.ToString)
+         Return sResText
       End Try
    End Function
 
@@ -225,6 +229,7 @@ icoACTReplace
          Return (String.Format(sResText, arg))
       Catch ex As Exception
          MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & ControlChars.NewLine & ControlChars.NewLine & ex.ToString)
+         Return sResText
       End Try
    End Function
 
@@ -234,6 +239,7 @@ icoACTReplace
          Return (String.Format(sResText, arg))
       Catch ex As Exception
          MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & ControlChars.NewLine & ControlChars.NewLine & ex.ToString)
+         Return sResText
       End Try
    End Function
 

@@ -11,10 +11,11 @@ Public Class CallHistoryManagerRes
         Dim sResText As String = XStr(ResText)
         Try
             ' Malformed braces or a placeholder index beyond the supplied args throw here; GetText
-            ' then returns Nothing after the message.
+            ' then returns the unformatted text after the message.
             GetText = String.Format(sResText, arg)
         Catch ex As Exception
             MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & Environment.NewLine & Environment.NewLine & ex.ToString)
+            GetText = sResText
         End Try
     End Function
 

@@ -58,6 +58,7 @@ Public Class CallSearchManagerRes
 
     Catch exp As Exception
       MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & NewLine & NewLine & exp.ToString())
+      sFormatedText = sResourceText
     End Try
 
     Return sFormatedText

@@ -109,10 +109,11 @@ Public Class GlobalRes
     RS = XStr(ResText)
     Try
       ' A format error, such as "{1}" with one argument, is shown as a message, and the function
-      ' then returns Nothing.
+      ' then returns the unformatted text.
       i = String.Format(RS, arg)
     Catch ex As Exception
       MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & System.Environment.NewLine & System.Environment.NewLine & ex.ToString)
+      i = RS
     End Try
     Return i
   End Function

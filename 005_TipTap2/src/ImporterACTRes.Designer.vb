@@ -14,7 +14,7 @@ Public Class ImporterACTRes
         Catch exc As Exception
             MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & System.Environment.NewLine & System.Environment.NewLine & exc.ToString)
         End Try
-        Return Nothing
+        Return sText
     End Function
 
     Public Function GetIcon(ByVal ResIcon As Icon) As System.Drawing.Icon

@@ -75,7 +75,7 @@ Public Class TapiManagerRes
 
     ''' <summary>
     ''' Fills {0}, {1}… from arg. For example, "{0} von {1}" with "3", "5" gives "3 von 5". If a
-    ''' placeholder has no argument, a message box is shown and Nothing is returned.
+    ''' placeholder has no argument, a message box is shown and the unformatted text is returned.
     ''' </summary>
     Public Function GetText(ByVal ResText As TapiManagerRes.Text, ByVal ParamArray arg() As String) As String
         Dim sText As String
@@ -87,6 +87,7 @@ Public Class TapiManagerRes
         Catch ex As Exception
             MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & Environment.NewLine & Environment.NewLine & _
                              ex.ToString)
+            GetText = sText
         End Try
 
     End Function

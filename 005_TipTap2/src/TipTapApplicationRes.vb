@@ -50,7 +50,7 @@ Public Class TipTapApplicationRes
 
     ''' <summary>
     ''' Fills {0}, {1}… from arg. For example, "{0} von {1}" with "2", "4" gives "2 von 4". If
-    ''' formatting fails, Nothing is returned after a message box.
+    ''' formatting fails, the unformatted text is returned after a message box.
     ''' </summary>
     Public Function GetText(ByVal ResText As TipTapApplicationRes.Text, ByVal ParamArray arg() As String) As String
         Dim sText As String
@@ -62,6 +62,7 @@ Public Class TipTapApplicationRes
         Catch ex As Exception
             MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & Environment.NewLine & Environment.NewLine & _
                              ex.ToString)
+            GetText = sText
         End Try
 
     End Function

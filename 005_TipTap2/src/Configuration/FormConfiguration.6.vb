@@ -324,10 +324,11 @@ Public Class TipTapConfigurationRes
     Dim sRouting As String = Me.XStr(ResText)
 
     Try
-      ' If formatting fails, a message is shown and the function returns Nothing.
+      ' If formatting fails, a message is shown and the function returns the unformatted text.
       GetText = String.Format(sRouting, arg)
     Catch ex As System.Exception
       MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & System.Environment.NewLine & System.Environment.NewLine & ex.ToString)
+      GetText = sRouting
     End Try
   End Function
 

@@ -46,11 +46,12 @@ Namespace Configuration.Settings
             ' XStr never throws; if lookup fails it returns "ResourceText(name)".
             Dim sUnformated As String = Me.XStr(ResText)
             Try
-                ' If the arguments do not fit the placeholders, a message is shown and Nothing is
-                ' returned.
+                ' If the arguments do not fit the placeholders, a message is shown and the
+                ' unformatted text is returned.
                 sResult = String.Format(sUnformated, arg)
             Catch ex As Exception
                 MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & Environment.NewLine & Environment.NewLine & ex.ToString)
+                sResult = sUnformated
             End Try
             Return sResult
         End Function
