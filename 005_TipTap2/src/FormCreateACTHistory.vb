@@ -142,7 +142,7 @@ Public Class FormCreateACTHistory
     Private Function GetActivityID(ByVal HistoryID As Integer) As Integer
         Dim i As Integer
 
-        For i = 0 To UBound(m_aHistoryTypes)
+        For i = 0 To m_lHistoryTypeCount - 1
             If m_aHistoryTypes(i).ID = HistoryID Then
                 GetActivityID = m_aHistoryTypes(i).ActivityID
                 Exit Function
