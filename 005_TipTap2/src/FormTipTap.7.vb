@@ -799,9 +799,9 @@ Partial Public Class FormTipTap
       Dim ColumnHeader As ExtendedColumnHeader
 
       ' übergebenen Spaltennamen suchen
-      For Each ColumnHeader In Me.lvCallHistory.Columns
+      For Each ColumnHeader In oListView.Columns
 
-        ' Headers are matched by text in lvCallHistory, whichever list is passed, and every column
+        ' Headers are matched by text in the passed list, and every column
         ' must be an ExtendedColumnHeader for the For Each cast. If several headers share the
         ' text, the last match sets the sorter.
         If ColumnHeader.Text = ColumnName Then
