@@ -154,7 +154,7 @@ Partial Public Class FormTipTap
         ' The length is used as a Boolean, so any non-zero length counts as true and an empty
         ' message shows no dialog. A non-empty message is a problem the TapiManager reported
         ' without throwing; the form still finishes starting up.
-        If g_Tapi.ErrorMessage.Length Then
+        If g_Tapi IsNot Nothing AndAlso g_Tapi.ErrorMessage.Length Then
 
             MsgBox(g_Tapi.ErrorMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly)
 
