@@ -68,6 +68,9 @@ Public Class HTTPBrowser
         Dim abBuffer(8191) As Byte
         Dim lCount, lTotalCount2 As Integer
         Dim objEncoding As System.Text.Encoding
+        Dim objDecoder As System.Text.Decoder
+        Dim acChars() As Char
+        Dim lChars As Integer
         Dim objHTTP_WebRequest As System.Net.HttpWebRequest
         Dim objHTTP_WebResponse As System.Net.HttpWebResponse
         Dim objStream As System.IO.Stream
@@ -102,7 +105,13 @@ Public Class HTTPBrowser
         objStream = objHTTP_WebResponse.GetResponseStream()
 
         lTotalCount2 = 0
-        objEncoding = System.Text.Encoding.UTF7
+        Try
+            objEncoding = System.Text.Encoding.GetEncoding(objHTTP_WebResponse.CharacterSet)
+        Catch exc As Exception
+            objEncoding = System.Text.Encoding.UTF8
+        End Try
+        objDecoder = objEncoding.GetDecoder()
+        ReDim acChars(objEncoding.GetMaxCharCount(abBuffer.Length) - 1)
 
         objStringbuilder = New System.Text.StringBuilder
         Do
@@ -110,13 +119,16 @@ Public Class HTTPBrowser
             ' and appended in order.
             lCount = objStream.Read(abBuffer, 0, abBuffer.Length)
             If lCount > 0 Then
-                objStringbuilder.Append(objEncoding.GetString(abBuffer, 0, lCount))
+                lChars = objDecoder.GetChars(abBuffer, 0, lCount, acChars, 0)
+                objStringbuilder.Append(acChars, 0, lChars)
                 ' Window messages are processed between chunks. A handler that runs here still
                 ' sees HTMLCode as empty.
                 System.Windows.Forms.Application.DoEvents()
             End If
             lTotalCount2 = lTotalCount2 + 1
         Loop While lCount <> 0
+        objStream.Close()
+        objHTTP_WebResponse.Close()
 
         m_sHTMLCode = objStringbuilder.ToString()
 
@@ -165,8 +177,8 @@ Public Class HTTPBrowser
         ' The two arrays are parallel: entry i of From is replaced by entry i of Clear. They
         ' must keep the same length and order. Entities not listed, including numeric ones,
         ' are left as they are.
-        asHTMLSpecialCharFrom = New String() {"&nbsp;", "&amp;", "&quot;", "&lt;", "&gt;", "&reg;", "&copy;", "&bull;", "&trade;", "&auml;", "&Auml;", "&uuml;", "&Uuml;", "&ouml;", "&Ouml;", "&szlig;"}
-        asHTMLSpecialCharClear = New String() {" ", "&", """", "<", ">", "®", "©", "€", "TM", "ä", "Ä", "ü", "Ü", "ö", "Ö", "ß"}
+        asHTMLSpecialCharFrom = New String() {"&nbsp;", "&quot;", "&lt;", "&gt;", "&reg;", "&copy;", "&bull;", "&trade;", "&auml;", "&Auml;", "&uuml;", "&Uuml;", "&ouml;", "&Ouml;", "&szlig;", "&amp;"}
+        asHTMLSpecialCharClear = New String() {" ", """", "<", ">", "®", "©", "•", "TM", "ä", "Ä", "ü", "Ü", "ö", "Ö", "ß", "&"}
 
         For lIndex = 0 To asHTMLSpecialCharFrom.Length - 1
             stbNewText.Replace(asHTMLSpecialCharFrom(lIndex), asHTMLSpecialCharClear(lIndex))
