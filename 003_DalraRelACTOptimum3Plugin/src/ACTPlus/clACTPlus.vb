@@ -366,6 +366,8 @@ Public Class clACTPlus
             ' the dialog closes.
             CType(m_ACTApp, Form).AddOwnedForm(Status2)
             Status2.ShowDialog(m_ACTApp)
+            CType(m_ACTApp, Form).RemoveOwnedForm(Status2)
+            Status2.Dispose()
 
 
         Catch ex As Exception
@@ -493,6 +495,8 @@ Public Class clACTPlus
             Status1.Mode = frmStatusACTPlus1.enmMode.getContactsCompany
             CType(m_ACTApp, Form).AddOwnedForm(Status1)
             Status1.ShowDialog(m_ACTApp)
+            CType(m_ACTApp, Form).RemoveOwnedForm(Status1)
+            Status1.Dispose()
 
         Catch ex As Exception
             MsgBox("Fehler bei der Methode mnuGetContactsCompany_Clicked!" & vbCrLf & vbCrLf & ex.Message)
@@ -616,6 +620,8 @@ Public Class clACTPlus
             Status1.Mode = frmStatusACTPlus1.enmMode.getContactsGroup
             CType(m_ACTApp, Form).AddOwnedForm(Status1)
             Status1.ShowDialog(m_ACTApp)
+            CType(m_ACTApp, Form).RemoveOwnedForm(Status1)
+            Status1.Dispose()
 
         Catch ex As Exception
             MsgBox("Fehler bei der Methode mnuGetContactsGroup_Clicked!" & vbCrLf & vbCrLf & ex.Message)
