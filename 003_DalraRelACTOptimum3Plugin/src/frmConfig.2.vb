@@ -1,4 +1,0 @@
-Partial Public Class frmConfig
-    Inherits System.Windows.Forms.Form
-
-End Class
