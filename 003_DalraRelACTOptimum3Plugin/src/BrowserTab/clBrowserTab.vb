@@ -53,9 +53,9 @@ Public Class clBrowserTab
 #Region "methods of plugin"
 
     Private Sub CreateTabPages(ByRef TabPages() As clBrowserTabPage, ByRef TabPageState() As clTabPageState, ByRef TabPageSettings() As clTabPageSetting)
-        Dim lErr1 As System.Exception
-        Dim lErr2 As System.Exception
-        Dim lErr3 As System.Exception
+        Dim ex1 As System.Exception
+        Dim ex2 As System.Exception
+        Dim ex3 As System.Exception
         Dim lTabPageIndex As Integer
 
         ' Old pages are disposed before the arrays are replaced. The ByRef parameters then replace
@@ -87,8 +87,8 @@ Public Class clBrowserTab
                             TabPageState(lTabPageIndex) = New clTabPageState
                             TabPageState(lTabPageIndex).tabExists = True
                             TabPageState(lTabPageIndex).tabLoaded = False
-                        Catch lErr1
-                            MessageBox.Show(lErr1.ToString)
+                        Catch ex1
+                            MessageBox.Show(ex1.ToString)
                         End Try
                     Else
                         ' A disabled or missing setting still gets a state with tabExists False,
@@ -99,8 +99,8 @@ Public Class clBrowserTab
                             TabPageState(lTabPageIndex) = New clTabPageState
                             TabPageState(lTabPageIndex).tabExists = False
                             TabPageState(lTabPageIndex).tabLoaded = False
-                        Catch lErr2
-                            MessageBox.Show(lErr2.ToString)
+                        Catch ex2
+                            MessageBox.Show(ex2.ToString)
                         End Try
                     End If
                 Else
@@ -109,8 +109,8 @@ Public Class clBrowserTab
                         TabPageState(lTabPageIndex) = New clTabPageState
                         TabPageState(lTabPageIndex).tabExists = False
                         TabPageState(lTabPageIndex).tabLoaded = False
-                    Catch lErr3
-                        MessageBox.Show(lErr3.ToString)
+                    Catch ex3
+                        MessageBox.Show(ex3.ToString)
                     End Try
                 End If
             Next
@@ -215,7 +215,7 @@ Public Class clBrowserTab
         ' values of a newly selected record are not applied. Every other type builds a new URL
         ' from the current record first.
         Select Case TabPageSettings(lTabPageIndex).refreshType
-            Case 0 ' neue Seite aufrufen
+            Case clTabPageSetting.enmRefreshType.refreshUrlAndPage ' neue Seite aufrufen
                 ' The error flag and list are reset before every build because getFieldValue only
                 ' adds to them. Every place that sets bTabPageError also appends an entry, so
                 ' sTabPageError is never Nothing in the Else branch.
@@ -239,7 +239,7 @@ Public Class clBrowserTab
                             sTabPageError)
                     End If
                 End If
-            Case 1 ' seite neu laden
+            Case clTabPageSetting.enmRefreshType.refreshOnlyPage ' seite neu laden
                 CurrentBrowserTabPage.RefreshBrowser(TabPageSettings(lTabPageIndex).refreshType)
             Case Else ' neue Seite aufrufen
                 bTabPageError = False
@@ -746,8 +746,8 @@ Public Class clBrowserTab
         ' case and mapped to the internal name that GetContactFieldDescriptor expects.
         Dim sFieldNameFull As String = getContactFieldFullName(sFieldName)
         If Not (sFieldNameFull = "") Then
-            Dim CurrentFieldDescriptioion As ContactFieldDescriptor = m_ACTApp.ActFramework.Contacts.GetContactFieldDescriptor(sFieldNameFull, True)
-            Return CStr(CurrentFieldDescriptioion.GetValue(CurrentContact))
+            Dim CurrentFieldDescriptor As ContactFieldDescriptor = m_ACTApp.ActFramework.Contacts.GetContactFieldDescriptor(sFieldNameFull, True)
+            Return CStr(CurrentFieldDescriptor.GetValue(CurrentContact))
         Else
             bTabPageErrorFieldValue = True
             Return Nothing
@@ -755,17 +755,17 @@ Public Class clBrowserTab
     End Function
 
     Public Function getContactFieldFullName(ByVal sDisplayName As String) As String
-        Dim CurrentFieldDescriptioion As ContactFieldDescriptor
-        Dim AllFieldDescriptoions() As ContactFieldDescriptor
-        Dim lAllFieldDescriptoionIndex As Integer
+        Dim CurrentFieldDescriptor As ContactFieldDescriptor
+        Dim AllFieldDescriptors() As ContactFieldDescriptor
+        Dim lFieldDescriptorIndex As Integer
 
-        AllFieldDescriptoions = m_ACTFramework.Contacts.GetContactFieldDescriptors
+        AllFieldDescriptors = m_ACTFramework.Contacts.GetContactFieldDescriptors
 
-        For lAllFieldDescriptoionIndex = 0 To AllFieldDescriptoions.Length - 1 Step 1
-            CurrentFieldDescriptioion = AllFieldDescriptoions(lAllFieldDescriptoionIndex)
+        For lFieldDescriptorIndex = 0 To AllFieldDescriptors.Length - 1 Step 1
+            CurrentFieldDescriptor = AllFieldDescriptors(lFieldDescriptorIndex)
             ' The first descriptor whose display name matches wins.
-            If CurrentFieldDescriptioion.DisplayName.ToUpper = sDisplayName.ToUpper Then
-                Return CurrentFieldDescriptioion.Name
+            If CurrentFieldDescriptor.DisplayName.ToUpper = sDisplayName.ToUpper Then
+                Return CurrentFieldDescriptor.Name
             End If
         Next
         ' An empty string means no display name matched, and the caller treats that as an unknown
@@ -782,8 +782,8 @@ Public Class clBrowserTab
         ' VB's = treats Nothing as equal to "", so the error branch is taken.
         Dim sFieldNameFull As String = getGroupFieldFullName(sFieldName)
         If Not (sFieldNameFull = "") Then
-            Dim CurrentFieldDescriptioion As GroupFieldDescriptor = m_ACTApp.ActFramework.Groups.GetGroupFieldDescriptor(sFieldNameFull, True)
-            Return CStr(CurrentFieldDescriptioion.GetValue(CurrentGroup))
+            Dim CurrentFieldDescriptor As GroupFieldDescriptor = m_ACTApp.ActFramework.Groups.GetGroupFieldDescriptor(sFieldNameFull, True)
+            Return CStr(CurrentFieldDescriptor.GetValue(CurrentGroup))
         Else
             bTabPageErrorFieldValue = True
             Return Nothing
@@ -791,16 +791,16 @@ Public Class clBrowserTab
     End Function
 
     Public Function getGroupFieldFullName(ByVal sDisplayName As String) As String
-        Dim CurrentFieldDescriptioion As GroupFieldDescriptor
-        Dim AllFieldDescriptoions() As GroupFieldDescriptor
-        Dim lAllFieldDescriptoionIndex As Integer
+        Dim CurrentFieldDescriptor As GroupFieldDescriptor
+        Dim AllFieldDescriptors() As GroupFieldDescriptor
+        Dim lFieldDescriptorIndex As Integer
 
-        AllFieldDescriptoions = m_ACTFramework.Groups.GetGroupFieldDescriptors
+        AllFieldDescriptors = m_ACTFramework.Groups.GetGroupFieldDescriptors
 
-        For lAllFieldDescriptoionIndex = 0 To AllFieldDescriptoions.Length - 1 Step 1
-            CurrentFieldDescriptioion = AllFieldDescriptoions(lAllFieldDescriptoionIndex)
-            If CurrentFieldDescriptioion.DisplayName.ToUpper = sDisplayName.ToUpper Then
-                Return CurrentFieldDescriptioion.Name
+        For lFieldDescriptorIndex = 0 To AllFieldDescriptors.Length - 1 Step 1
+            CurrentFieldDescriptor = AllFieldDescriptors(lFieldDescriptorIndex)
+            If CurrentFieldDescriptor.DisplayName.ToUpper = sDisplayName.ToUpper Then
+                Return CurrentFieldDescriptor.Name
             End If
         Next
     End Function
@@ -814,8 +814,8 @@ Public Class clBrowserTab
         ' and takes the error branch.
         Dim sFieldNameFull As String = getCompanyFieldFullName(sFieldName)
         If Not (sFieldNameFull = "") Then
-            Dim CurrentFieldDescriptioion As CompanyFieldDescriptor = m_ACTApp.ActFramework.Companies.GetCompanyFieldDescriptor(sFieldNameFull, True)
-            Return CStr(CurrentFieldDescriptioion.GetValue(CurrentCompany))
+            Dim CurrentFieldDescriptor As CompanyFieldDescriptor = m_ACTApp.ActFramework.Companies.GetCompanyFieldDescriptor(sFieldNameFull, True)
+            Return CStr(CurrentFieldDescriptor.GetValue(CurrentCompany))
         Else
             bTabPageErrorFieldValue = True
             Return Nothing
@@ -823,16 +823,16 @@ Public Class clBrowserTab
     End Function
 
     Public Function getCompanyFieldFullName(ByVal sDisplayName As String) As String
-        Dim CurrentFieldDescriptioion As CompanyFieldDescriptor
-        Dim AllFieldDescriptoions() As CompanyFieldDescriptor
-        Dim lAllFieldDescriptoionIndex As Integer
+        Dim CurrentFieldDescriptor As CompanyFieldDescriptor
+        Dim AllFieldDescriptors() As CompanyFieldDescriptor
+        Dim lFieldDescriptorIndex As Integer
 
-        AllFieldDescriptoions = m_ACTFramework.Companies.GetCompanyFieldDescriptors
+        AllFieldDescriptors = m_ACTFramework.Companies.GetCompanyFieldDescriptors
 
-        For lAllFieldDescriptoionIndex = 0 To AllFieldDescriptoions.Length - 1 Step 1
-            CurrentFieldDescriptioion = AllFieldDescriptoions(lAllFieldDescriptoionIndex)
-            If CurrentFieldDescriptioion.DisplayName.ToUpper = sDisplayName.ToUpper Then
-                Return CurrentFieldDescriptioion.Name
+        For lFieldDescriptorIndex = 0 To AllFieldDescriptors.Length - 1 Step 1
+            CurrentFieldDescriptor = AllFieldDescriptors(lFieldDescriptorIndex)
+            If CurrentFieldDescriptor.DisplayName.ToUpper = sDisplayName.ToUpper Then
+                Return CurrentFieldDescriptor.Name
             End If
         Next
     End Function

@@ -50,7 +50,7 @@ Public Class clBrowserTabPage : Inherits TabPage
     Public Event ReloadClicked(ByVal sender As Object, ByVal e As EventArgs)
     Public Event StatusChanged(ByVal sender As Object, ByVal Status As String)
 
-    Private WithEvents label1 As Label
+    Private WithEvents lblDemo As Label
     Private WithEvents reloadLabel As LinkLabel
 
     Public Title, URL As String
@@ -74,7 +74,7 @@ Public Class clBrowserTabPage : Inherits TabPage
 
         'Der state übernimmt nun als Text den Namen und auch encapsulation.
         webBrowser = New AxWebBrowser
-        label1 = New Label
+        lblDemo = New Label
         reloadLabel = New LinkLabel
 
         'Browser erzeugen
@@ -102,20 +102,20 @@ Public Class clBrowserTabPage : Inherits TabPage
 
         If (bIsDemo = True) Then
             ' 
-            'label1
+            'lblDemo
             '            
-            Me.label1.Enabled = True
-            Me.label1.Visible = True
-            Me.label1.TabIndex = 2
+            Me.lblDemo.Enabled = True
+            Me.lblDemo.Visible = True
+            Me.lblDemo.TabIndex = 2
             ' Alpha 255 with red, green and blue all 0 gives opaque black.
-            Me.label1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
-            Me.label1.Dock = System.Windows.Forms.DockStyle.Fill
-            Me.label1.Text = m_BrowserTab.m_Res.GetTextText(clRes.enmResTextText.BrowserTabDemoLabel)
-            Me.label1.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold)
-            Me.label1.TextAlign = ContentAlignment.MiddleCenter
-            Me.Controls.Add(Me.label1)
+            Me.lblDemo.ForeColor = System.Drawing.Color.FromArgb(255, 0, 0, 0)
+            Me.lblDemo.Dock = System.Windows.Forms.DockStyle.Fill
+            Me.lblDemo.Text = m_BrowserTab.m_Res.GetTextText(clRes.enmResTextText.BrowserTabDemoLabel)
+            Me.lblDemo.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold)
+            Me.lblDemo.TextAlign = ContentAlignment.MiddleCenter
+            Me.Controls.Add(Me.lblDemo)
             ' The Fill-docked notice covers the browser until it is clicked.
-            Me.label1.BringToFront()
+            Me.lblDemo.BringToFront()
         End If
         Me.ResumeLayout(False)
     End Sub
@@ -127,10 +127,10 @@ Public Class clBrowserTabPage : Inherits TabPage
     Sub RefreshBrowser(ByVal refreshType As Integer)
         If Me.Visible Then
             Select Case refreshType
-                Case 0
+                Case clTabPageSetting.enmRefreshType.refreshUrlAndPage
                     lMustRefresh = 0
                     loadCurrentURL()
-                Case 1
+                Case clTabPageSetting.enmRefreshType.refreshOnlyPage
                     lMustRefresh = 0
                     refreshCurrentPage()
                 Case Else
@@ -321,9 +321,9 @@ Public Class clBrowserTabPage : Inherits TabPage
 
 #Region " label1_Click "
 
-    Private Sub label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles label1.Click
+    Private Sub label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDemo.Click
         ' Moves the demo notice behind the browser instead of hiding it.
-        label1.SendToBack()
+        lblDemo.SendToBack()
     End Sub
 
 #End Region

@@ -31,7 +31,7 @@ Public Class clBrowserTabSettings
             ' minus that role's index. For example, with current role index 1 and configRole 3,
             ' SelectedIndex is 2. saveConfig adds the same offset back, so both lines must use the
             ' same base.
-            Me.m_configForm.cbBrowserTabConfigRights.SelectedIndex = CType(m_configuration.conf_BrowserTab.configRole - roles.getRoleIndex(roles.getCurrentRole()), Integer)
+            Me.m_configForm.cbBrowserTabConfigRights.SelectedIndex = m_configuration.conf_BrowserTab.configRole - roles.getRoleIndex(roles.getCurrentRole())
             Me.m_configForm.cbBrowserTabConfigRights.Enabled = True
         Else
             Me.m_configForm.tcACTOptimum.TabPages.Item(2).Enabled = False
@@ -193,10 +193,10 @@ Public Class clBrowserTabSettings
             ' are overwritten.
             Dim oListViewItem As System.Windows.Forms.ListViewItem = CType(ListView.Items(i).Clone, System.Windows.Forms.ListViewItem)
             Dim oListViewItemTemp As System.Windows.Forms.ListViewItem = CType(ListView.Items(i - 1).Clone, System.Windows.Forms.ListViewItem)
-            Dim oFTPSetting As clTabPageSetting = TabPageSettingTemp(i)
-            Dim oFTPSettingTemp As clTabPageSetting = TabPageSettingTemp(i - 1)
-            TabPageSettingTemp(i) = oFTPSettingTemp
-            TabPageSettingTemp(i - 1) = oFTPSetting
+            Dim oTabPageSetting As clTabPageSetting = TabPageSettingTemp(i)
+            Dim oTabPageSettingTemp As clTabPageSetting = TabPageSettingTemp(i - 1)
+            TabPageSettingTemp(i) = oTabPageSettingTemp
+            TabPageSettingTemp(i - 1) = oTabPageSetting
             ListView.Items(i) = oListViewItemTemp
             ListView.Items(i - 1) = oListViewItem
             ' Selecting the moved row keeps it selected, so repeated clicks keep moving the same
@@ -231,10 +231,10 @@ Public Class clBrowserTabSettings
             i = ListView.SelectedIndices.Item(0)
             Dim oListViewItem As System.Windows.Forms.ListViewItem = CType(ListView.Items(i).Clone, System.Windows.Forms.ListViewItem)
             Dim oListViewItemTemp As System.Windows.Forms.ListViewItem = CType(ListView.Items(i + 1).Clone, System.Windows.Forms.ListViewItem)
-            Dim oFTPSetting As clTabPageSetting = TabPageSettingTemp(i)
-            Dim oFTPSettingTemp As clTabPageSetting = TabPageSettingTemp(i + 1)
-            TabPageSettingTemp(i) = oFTPSettingTemp
-            TabPageSettingTemp(i + 1) = oFTPSetting
+            Dim oTabPageSetting As clTabPageSetting = TabPageSettingTemp(i)
+            Dim oTabPageSettingTemp As clTabPageSetting = TabPageSettingTemp(i + 1)
+            TabPageSettingTemp(i) = oTabPageSettingTemp
+            TabPageSettingTemp(i + 1) = oTabPageSetting
             ListView.Items(i) = oListViewItemTemp
             ListView.Items(i + 1) = oListViewItem
             ListView.Items(i + 1).Selected = True
@@ -305,11 +305,11 @@ Public Class clBrowserTabSettings
                     If frmBrowserTabConfig.optRefreshUrlAndPage.Checked Then
                         ' refreshType 0 means URL and page, 1 means page only. Anything else falls
                         ' back to 0.
-                        .refreshType = 0
+                        .refreshType = clTabPageSetting.enmRefreshType.refreshUrlAndPage
                     ElseIf frmBrowserTabConfig.optRefreshOnlyPage.Checked Then
-                        .refreshType = 1
+                        .refreshType = clTabPageSetting.enmRefreshType.refreshOnlyPage
                     Else
-                        .refreshType = 0
+                        .refreshType = clTabPageSetting.enmRefreshType.refreshUrlAndPage
                     End If
                     .UTF8Encoding = frmBrowserTabConfig.chkUTF8.Checked
                     ' New entries start enabled, matching the checked list item added below.
@@ -378,9 +378,9 @@ Public Class clBrowserTabSettings
                 .txtURL.Lines = strURL.Split(vbLf.ToCharArray())
                 .chkRefresh.Checked = TabPageSettingTemp(oListIndex).Refresh
                 ' Stored values other than 0 and 1 open as "URL and page".
-                If TabPageSettingTemp(oListIndex).refreshType = 0 Then
+                If TabPageSettingTemp(oListIndex).refreshType = clTabPageSetting.enmRefreshType.refreshUrlAndPage Then
                     .optRefreshUrlAndPage.Checked = True
-                ElseIf TabPageSettingTemp(oListIndex).refreshType = 1 Then
+                ElseIf TabPageSettingTemp(oListIndex).refreshType = clTabPageSetting.enmRefreshType.refreshOnlyPage Then
                     .optRefreshOnlyPage.Checked = True
                 Else
                     .optRefreshUrlAndPage.Checked = True
@@ -418,11 +418,11 @@ Public Class clBrowserTabSettings
                         End If
                         .Refresh = frmBrowserTabConfig.chkRefresh.Checked
                         If frmBrowserTabConfig.optRefreshUrlAndPage.Checked Then
-                            .refreshType = 0
+                            .refreshType = clTabPageSetting.enmRefreshType.refreshUrlAndPage
                         ElseIf frmBrowserTabConfig.optRefreshOnlyPage.Checked Then
-                            .refreshType = 1
+                            .refreshType = clTabPageSetting.enmRefreshType.refreshOnlyPage
                         Else
-                            .refreshType = 0
+                            .refreshType = clTabPageSetting.enmRefreshType.refreshUrlAndPage
                         End If
                         .UTF8Encoding = frmBrowserTabConfig.chkUTF8.Checked
                     End With
@@ -489,7 +489,7 @@ Public Class clConfigBrowserTab
     Public TabPageSettingsContact() As clTabPageSetting
     Public TabPageSettingsGroup() As clTabPageSetting
     Public TabPageSettingsCompany() As clTabPageSetting
-    Public configRole As Integer = 2
+    Public configRole As Integer = clRoles.enmRoles.Standard
 
     ''' <summary>
     ''' Returns False if any region holds a Nothing entry or an entry whose URL is Nothing. A
