@@ -235,7 +235,7 @@ Public Class clAutoNum2
             frmAutoNum.ToolTip.SetToolTip(frmAutoNum.picBanner, "Info über DalraRel AutoNum2")
 
             'Als Dialog mit Owner anzeigen
-            Call DirectCast(m_ACTApp, System.Windows.Forms.Form).AddOwnedForm(frmAutoNum)
+            Call m_ACTApp.AddOwnedForm(frmAutoNum)
             ' ShowDialog blocks until the form closes, so everything below reads the final option
             ' state. It runs however the dialog was closed, cancel included.
             Call frmAutoNum.ShowDialog(m_ACTApp)
@@ -269,7 +269,7 @@ Public Class clAutoNum2
                         m_Configuration.lModusCompany = clConfigAutoNum2.enmAutoNumModus.AlleKontakte
                     End If
             End Select
-            Call DirectCast(m_ACTApp, System.Windows.Forms.Form).RemoveOwnedForm(frmAutoNum)
+            Call m_ACTApp.RemoveOwnedForm(frmAutoNum)
             frmAutoNum.Dispose()
 
         Catch exAct As Exception

@@ -36,7 +36,7 @@ Public Class clAutoNum2Settings
         Dim ContactField As ContactFieldDescriptor
         Dim GroupField As GroupFieldDescriptor
         Dim CompanyField As CompanyFieldDescriptor
-        Dim Dummy As Integer
+        Dim i As Integer
         ' Local structures start with both strings Nothing until filled from the configuration or
         ' a matching field.
         Dim FieldContact, FieldGroup, FieldCompany As sFields
@@ -111,9 +111,9 @@ Public Class clAutoNum2Settings
                     End If
                 End If
             Next
-            For Dummy = 0 To m_configForm.cbFieldContact.Items.Count - 1
-                If FieldContact.DisplayName = CStr(m_configForm.cbFieldContact.Items(Dummy)) Then
-                    m_configForm.cbFieldContact.SelectedIndex = Dummy
+            For i = 0 To m_configForm.cbFieldContact.Items.Count - 1
+                If FieldContact.DisplayName = CStr(m_configForm.cbFieldContact.Items(i)) Then
+                    m_configForm.cbFieldContact.SelectedIndex = i
                     Exit For
                 End If
             Next
@@ -143,9 +143,9 @@ Public Class clAutoNum2Settings
                     End If
                 End If
             Next
-            For Dummy = 0 To m_configForm.cbFieldGroup.Items.Count - 1
-                If FieldGroup.DisplayName = CStr(m_configForm.cbFieldGroup.Items(Dummy)) Then
-                    m_configForm.cbFieldGroup.SelectedIndex = Dummy
+            For i = 0 To m_configForm.cbFieldGroup.Items.Count - 1
+                If FieldGroup.DisplayName = CStr(m_configForm.cbFieldGroup.Items(i)) Then
+                    m_configForm.cbFieldGroup.SelectedIndex = i
                     Exit For
                 End If
             Next
@@ -172,9 +172,9 @@ Public Class clAutoNum2Settings
                     End If
                 End If
             Next
-            For Dummy = 0 To m_configForm.cbFieldCompany.Items.Count - 1
-                If FieldCompany.DisplayName = CStr(m_configForm.cbFieldCompany.Items(Dummy)) Then
-                    m_configForm.cbFieldCompany.SelectedIndex = Dummy
+            For i = 0 To m_configForm.cbFieldCompany.Items.Count - 1
+                If FieldCompany.DisplayName = CStr(m_configForm.cbFieldCompany.Items(i)) Then
+                    m_configForm.cbFieldCompany.SelectedIndex = i
                     Exit For
                 End If
             Next
@@ -192,7 +192,7 @@ Public Class clAutoNum2Settings
     '----------------------------------------------------------
     Public Overrides Sub saveConfig()
         '----------------------------------------------------------
-        Dim Dummy, DummyContact, DummyGroup, DummyCompany As Integer
+        Dim iContact, iGroup, iCompany As Integer
         '----------------------------------------------------------
         If m_bchangeRoles = True Then
             ' Inverse of the index mapping in loadConfig.
@@ -207,27 +207,27 @@ Public Class clAutoNum2Settings
             ' entry, the old value is kept.
             If m_configForm.cbFieldContact.SelectedIndex <> -1 Then
                 ' No Exit For, so with duplicate display names the last match is stored.
-                For DummyContact = 0 To aFieldsContact.Length - 1
-                    If aFieldsContact(DummyContact).DisplayName = CStr(m_configForm.cbFieldContact.Items(m_configForm.cbFieldContact.SelectedIndex)) Then
-                        m_configuration.conf_AutoNum.sNumFieldContact = aFieldsContact(DummyContact).FullName
+                For iContact = 0 To aFieldsContact.Length - 1
+                    If aFieldsContact(iContact).DisplayName = CStr(m_configForm.cbFieldContact.Items(m_configForm.cbFieldContact.SelectedIndex)) Then
+                        m_configuration.conf_AutoNum.sNumFieldContact = aFieldsContact(iContact).FullName
                     End If
                 Next
             Else
                 m_configuration.conf_AutoNum.sNumFieldContact = ""
             End If
             If m_configForm.cbFieldGroup.SelectedIndex <> -1 Then
-                For DummyGroup = 0 To aFieldsGroup.Length - 1
-                    If aFieldsGroup(DummyGroup).DisplayName = CStr(m_configForm.cbFieldGroup.Items(m_configForm.cbFieldGroup.SelectedIndex)) Then
-                        m_configuration.conf_AutoNum.sNumFieldGroup = aFieldsGroup(DummyGroup).FullName
+                For iGroup = 0 To aFieldsGroup.Length - 1
+                    If aFieldsGroup(iGroup).DisplayName = CStr(m_configForm.cbFieldGroup.Items(m_configForm.cbFieldGroup.SelectedIndex)) Then
+                        m_configuration.conf_AutoNum.sNumFieldGroup = aFieldsGroup(iGroup).FullName
                     End If
                 Next
             Else
                 m_configuration.conf_AutoNum.sNumFieldGroup = ""
             End If
             If m_configForm.cbFieldCompany.SelectedIndex <> -1 Then
-                For DummyCompany = 0 To aFieldsCompany.Length - 1
-                    If aFieldsCompany(DummyCompany).DisplayName = CStr(m_configForm.cbFieldCompany.Items(m_configForm.cbFieldCompany.SelectedIndex)) Then
-                        m_configuration.conf_AutoNum.sNumFieldCompany = aFieldsCompany(DummyCompany).FullName
+                For iCompany = 0 To aFieldsCompany.Length - 1
+                    If aFieldsCompany(iCompany).DisplayName = CStr(m_configForm.cbFieldCompany.Items(m_configForm.cbFieldCompany.SelectedIndex)) Then
+                        m_configuration.conf_AutoNum.sNumFieldCompany = aFieldsCompany(iCompany).FullName
                     End If
                 Next
             Else
@@ -303,18 +303,16 @@ Public Class clAutoNum2Settings
     Public Sub anpassen(ByVal lRegion As clPlugin.enmRegion, ByVal Status1 As frmStatusAutoNum2)
         '----------------------------------------------------------
         Dim lSize As Integer
-        Dim Dummy As Integer
-        Dim Dummy2 As Integer
-        Dim MaxC As Integer
+        Dim i As Integer
+        Dim iField As Integer
         Dim sPraefix As String
         Dim Field As MutableEntityFieldDescriptor
         Dim lNumber As Integer
-        Dim lNB As Integer
         Dim sFeldName As String
         Dim aEntities As MutableEntityList
         Dim LuCrit As clPlugin.LookupCriteriaUnit
-        Dim Dummy3 As Integer
-        Dim MaxC2 As Integer
+        Dim lProcessed As Integer
+        Dim lEntityCount As Integer
         Dim Entity As MutableEntity
         Dim sTmp As String
         Dim bMeldung As Boolean
@@ -332,27 +330,27 @@ Public Class clAutoNum2Settings
                     ' The chosen display name is mapped back to the field Name. There is no Exit
                     ' For, so the last entry with that display name wins. Without a match
                     ' sFeldName stays Nothing.
-                    For Dummy2 = 0 To aFieldsContact.Length - 1
-                        If aFieldsContact(Dummy2).DisplayName = CStr(m_configForm.cbFieldContact.Items(m_configForm.cbFieldContact.SelectedIndex)) Then
-                            sFeldName = aFieldsContact(Dummy2).FullName
+                    For iField = 0 To aFieldsContact.Length - 1
+                        If aFieldsContact(iField).DisplayName = CStr(m_configForm.cbFieldContact.Items(m_configForm.cbFieldContact.SelectedIndex)) Then
+                            sFeldName = aFieldsContact(iField).FullName
                         End If
                     Next
                 Case clPlugin.enmRegion.Group
                     If m_configForm.cbFieldGroup.SelectedIndex = -1 Then Exit Sub
                     lSize = m_configForm.nStellenGroup.Value
                     sPraefix = m_configForm.txtPraefixGroup.Text
-                    For Dummy2 = 0 To aFieldsGroup.Length - 1
-                        If aFieldsGroup(Dummy2).DisplayName = CStr(m_configForm.cbFieldGroup.Items(m_configForm.cbFieldGroup.SelectedIndex)) Then
-                            sFeldName = aFieldsGroup(Dummy2).FullName
+                    For iField = 0 To aFieldsGroup.Length - 1
+                        If aFieldsGroup(iField).DisplayName = CStr(m_configForm.cbFieldGroup.Items(m_configForm.cbFieldGroup.SelectedIndex)) Then
+                            sFeldName = aFieldsGroup(iField).FullName
                         End If
                     Next
                 Case clPlugin.enmRegion.Company
                     If m_configForm.cbFieldCompany.SelectedIndex = -1 Then Exit Sub
                     lSize = m_configForm.nStellenCompany.Value
                     sPraefix = m_configForm.txtPraefixCompany.Text
-                    For Dummy2 = 0 To aFieldsCompany.Length - 1
-                        If aFieldsCompany(Dummy2).DisplayName = CStr(m_configForm.cbFieldCompany.Items(m_configForm.cbFieldCompany.SelectedIndex)) Then
-                            sFeldName = aFieldsCompany(Dummy2).FullName
+                    For iField = 0 To aFieldsCompany.Length - 1
+                        If aFieldsCompany(iField).DisplayName = CStr(m_configForm.cbFieldCompany.Items(m_configForm.cbFieldCompany.SelectedIndex)) Then
+                            sFeldName = aFieldsCompany(iField).FullName
                         End If
                     Next
             End Select
@@ -371,18 +369,18 @@ Public Class clAutoNum2Settings
 
             aEntities = m_PluginClass.getListFromLookup(m_PluginClass.getLookup(lRegion, clPlugin.enmACTSuchModus.ohneDialog, LuCrit.buildLookupCriteria(m_ACTApp.ActFramework)))
 
-            Dummy3 = 0
+            lProcessed = 0
             ' The progress maximum is the record count and Value runs from 1 to that count. With
             ' no records the loop body never runs.
-            MaxC2 = aEntities.Count
+            lEntityCount = aEntities.Count
             Status1.ProgressBar.Minimum = 0
-            Status1.ProgressBar.Maximum = MaxC2
-            Status1.lblStatus.Text = Dummy3.ToString & " von " & MaxC2.ToString
-            For Dummy = 0 To aEntities.Count - 1
-                Entity = aEntities.GetMutableEntity(Dummy)
-                Dummy3 += 1
-                Status1.lblStatus.Text = Dummy3.ToString & " von " & MaxC2.ToString
-                Status1.ProgressBar.Value = Dummy3
+            Status1.ProgressBar.Maximum = lEntityCount
+            Status1.lblStatus.Text = lProcessed.ToString & " von " & lEntityCount.ToString
+            For i = 0 To aEntities.Count - 1
+                Entity = aEntities.GetMutableEntity(i)
+                lProcessed += 1
+                Status1.lblStatus.Text = lProcessed.ToString & " von " & lEntityCount.ToString
+                Status1.ProgressBar.Value = lProcessed
                 ' Lets the status dialog process clicks so that its cancel flag can be set before
                 ' the check below. The counter is raised first, so the label shows the record
                 ' where the run stopped.
@@ -430,7 +428,7 @@ Public Class clAutoNum2Settings
                         End If
                     End If
                 End If
-            Next Dummy
+            Next i
             ' Reached after a full run and after a cancel (Exit For), but not after an exception.
             m_ACTApp.RefreshLoadedViews()
         Catch ex As Exception
@@ -452,12 +450,12 @@ Public Class clAutoNum2Settings
     ''' empty string.
     ''' </summary>
     Public Function Nullen(ByVal lStellen As Integer) As String
-        Dim Dummy As Integer
+        Dim i As Integer
         Dim sNuller As String = ""
 
-        For Dummy = 1 To lStellen
+        For i = 1 To lStellen
             sNuller &= "0"
-        Next Dummy
+        Next i
         Nullen = sNuller
     End Function
     Public Overrides Function checkSettings() As String
@@ -513,7 +511,7 @@ Public Class clConfigAutoNum2
         End Try
         ' New configurations start with the digit-overflow warning switched on.
         bMeldung = True
-        configRole = 2
+        configRole = clRoles.enmRoles.Standard
     End Sub
 End Class
 

@@ -269,8 +269,8 @@ Namespace AutoNum2
                             ' dieser List for-Loop wird auch bis auf eins bei Alle Selektierten und Alle Kontakte benötigt
                         Case enmSuchModus.AktuelleSuche, enmSuchModus.AlleKontakte
                             gbProgress.Text = "Vorgangsanzeige - Nummerierung durchführen"
-                            Dim tempContact As MutableEntity
-                            Dim s3 As String
+                            Dim tempEntity As MutableEntity
+                            Dim sFieldValue As String
 
                             Dim listCount As Integer              ' Anzahl der Kontakte
                             Dim listCurrentCount As Integer 'Anzahl der aktuallen Kontakte
@@ -290,9 +290,9 @@ Namespace AutoNum2
                             lblStatus.Text = listCurrentCount.ToString & " von " & listCount.ToString
 
                             For i = 0 To list.Count - 1
-                                tempContact = list.GetMutableEntity(i)
+                                tempEntity = list.GetMutableEntity(i)
 
-                                s3 = CStr(Feld.GetValue(tempContact))
+                                sFieldValue = CStr(Feld.GetValue(tempEntity))
 
                                 '----
                                 ' neue Nummer schon hier erstellen, um zu schauen ob der StellenWertBereich nicht überschritten wird!
@@ -318,7 +318,7 @@ Namespace AutoNum2
                                 ' Only records with an empty field get a number. Records that are
                                 ' already numbered keep their value but still count toward the
                                 ' progress shown.
-                                If s3 = "" Then
+                                If sFieldValue = "" Then
                                     ' Numbering continues from the highest existing number. If the
                                     ' highest is 41, the first empty record receives 42.
                                     lHighestNumber = lHighestNumber + 1
@@ -340,9 +340,9 @@ Namespace AutoNum2
                                     If bAbbruch Then Exit For
 
                                     'Setzen des Feldinhaltes/Nummerierung
-                                    Feld.SetValue(tempContact, sPraefix & lHighestNumber.ToString(Nullen(lStellen)))
+                                    Feld.SetValue(tempEntity, sPraefix & lHighestNumber.ToString(Nullen(lStellen)))
 
-                                    tempContact.Update()
+                                    tempEntity.Update()
 
                                     iZaehler = iZaehler + 1
                                     ' In demo mode the run stops after ten records have actually
