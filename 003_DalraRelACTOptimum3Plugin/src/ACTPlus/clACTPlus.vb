@@ -364,9 +364,9 @@ Public Class clACTPlus
             Status2.Mode = frmStatusACTPlus2.enmMode.searchNotSelected
             ' With an owner set, the dialog stays above the main window. ShowDialog blocks until
             ' the dialog closes.
-            CType(m_ACTApp, Form).AddOwnedForm(Status2)
+            m_ACTApp.AddOwnedForm(Status2)
             Status2.ShowDialog(m_ACTApp)
-            CType(m_ACTApp, Form).RemoveOwnedForm(Status2)
+            m_ACTApp.RemoveOwnedForm(Status2)
             Status2.Dispose()
 
 
@@ -493,9 +493,9 @@ Public Class clACTPlus
             Dim Status1 As New frmStatusACTPlus1
             Status1.statusParent = Me
             Status1.Mode = frmStatusACTPlus1.enmMode.getContactsCompany
-            CType(m_ACTApp, Form).AddOwnedForm(Status1)
+            m_ACTApp.AddOwnedForm(Status1)
             Status1.ShowDialog(m_ACTApp)
-            CType(m_ACTApp, Form).RemoveOwnedForm(Status1)
+            m_ACTApp.RemoveOwnedForm(Status1)
             Status1.Dispose()
 
         Catch ex As Exception
@@ -516,7 +516,7 @@ Public Class clACTPlus
         Dim cList As ContactList
         ' An upper bound of -1 makes an empty array, so Length starts at 0 and the first compare
         ' loop does not run.
-        Dim sContacts(-1) As Guid
+        Dim aContactIDs(-1) As Guid
         Dim iCompareCounter As Integer
         Dim found As Boolean
         Try
@@ -558,7 +558,7 @@ Public Class clACTPlus
                     Status1.pbContact.Value = lCount
                     ' This shows the count before the current contact is checked, so it trails by
                     ' one until the next pass.
-                    Status1.lblCount.Text = String.Format("{0} gefunden", singularPlural(sContacts.Length, "Kontakt", "Kontakte"))
+                    Status1.lblCount.Text = String.Format("{0} gefunden", singularPlural(aContactIDs.Length, "Kontakt", "Kontakte"))
                     Application.DoEvents()
                     ' Cancel is read after DoEvents so a click on the dialog is processed first.
                     ' Leaving here skips the lookup, but the tagged items of the contact list were
@@ -570,8 +570,8 @@ Public Class clACTPlus
                     ' This linear search keeps each contact ID once, so a contact in two selected
                     ' companies is collected a single time. The cost grows with the square of the
                     ' number of contacts.
-                    For iCompareCounter = 0 To sContacts.Length - 1
-                        If actContact.ID = sContacts(iCompareCounter) Then
+                    For iCompareCounter = 0 To aContactIDs.Length - 1
+                        If actContact.ID = aContactIDs(iCompareCounter) Then
                             found = True
                             Exit For
                         End If
@@ -579,13 +579,13 @@ Public Class clACTPlus
                     If found = False Then
                         ' Grows the array by one element. Since the upper bound is set to the old
                         ' Length, 3 stored IDs become 4 slots and the new ID goes into index 3.
-                        ReDim Preserve sContacts(sContacts.Length)
-                        sContacts(sContacts.Length - 1) = actContact.ID
+                        ReDim Preserve aContactIDs(aContactIDs.Length)
+                        aContactIDs(aContactIDs.Length - 1) = actContact.ID
                     End If
                 Next
             Next
             ' The IDs are already unique from the search above.
-            cList.TaggedItems.AddRangeUnique(sContacts)
+            cList.TaggedItems.AddRangeUnique(aContactIDs)
             ' The tagged contacts are handed to LookupContactsSelected, and then the contact list
             ' view is shown.
             m_ACTApp.UILookupManager.LookupContactsSelected(m_ACTApp.ApplicationState.CurrentContactList.SortCriteria, cList)
@@ -602,10 +602,10 @@ Public Class clACTPlus
     Private Sub mnuGetContactsGroup_Clicked(ByVal sender As Object, ByVal e As EventArgs)
 
         Try
-            Dim mcCompanyCriterias As SortCriteria()
-            mcCompanyCriterias = m_ACTApp.ApplicationState.CurrentGroupList.SortCriteria
+            Dim mcGroupCriterias As SortCriteria()
+            mcGroupCriterias = m_ACTApp.ApplicationState.CurrentGroupList.SortCriteria
             Dim oColumn As Act.Framework.MetaData.Column
-            oColumn = m_ACTFramework.Lookups.GetCriteriaColumn(CType(mcCompanyCriterias(0).Property, GroupFieldDescriptor)).Column
+            oColumn = m_ACTFramework.Lookups.GetCriteriaColumn(CType(mcGroupCriterias(0).Property, GroupFieldDescriptor)).Column
             If compareVersion("9", getACTVersion) < 0 Then
                 If oColumn.ColumnType <> 0 Then
                     Dim Result As MsgBoxResult
@@ -618,9 +618,9 @@ Public Class clACTPlus
             Dim Status1 As New frmStatusACTPlus1
             Status1.statusParent = Me
             Status1.Mode = frmStatusACTPlus1.enmMode.getContactsGroup
-            CType(m_ACTApp, Form).AddOwnedForm(Status1)
+            m_ACTApp.AddOwnedForm(Status1)
             Status1.ShowDialog(m_ACTApp)
-            CType(m_ACTApp, Form).RemoveOwnedForm(Status1)
+            m_ACTApp.RemoveOwnedForm(Status1)
             Status1.Dispose()
 
         Catch ex As Exception
@@ -639,7 +639,7 @@ Public Class clACTPlus
         'Kontakte zur globalen Kontaktliste hinzu
 
         Dim cList As ContactList
-        Dim sContacts(-1) As Guid
+        Dim aContactIDs(-1) As Guid
         Dim iCompareCounter As Integer
         Dim found As Boolean
         Try
@@ -674,7 +674,7 @@ Public Class clACTPlus
                     lCount2 += 1
                     Status1.lblContact.Text = String.Format("{0} von {1} Kontakten", lCount2, Status1.pbContact.Maximum)
                     Status1.pbContact.Value = lCount2
-                    Status1.lblCount.Text = String.Format("{0} gefunden", singularPlural(sContacts.Length, "Kontakt", "Kontakte"))
+                    Status1.lblCount.Text = String.Format("{0} gefunden", singularPlural(aContactIDs.Length, "Kontakt", "Kontakte"))
                     Application.DoEvents()
                     If Status1.bCancel = True Then
                         Exit Sub
@@ -682,20 +682,20 @@ Public Class clACTPlus
                     found = False
                     ' This duplicate check keeps a contact that belongs to several groups to one
                     ' entry.
-                    For iCompareCounter = 0 To sContacts.Length - 1
-                        If actContact.ID = sContacts(iCompareCounter) Then
+                    For iCompareCounter = 0 To aContactIDs.Length - 1
+                        If actContact.ID = aContactIDs(iCompareCounter) Then
                             found = True
                             Exit For
                         End If
                     Next
                     If found = False Then
                         ' Grows the array by one, as in getContactsCompany.
-                        ReDim Preserve sContacts(sContacts.Length)
-                        sContacts(sContacts.Length - 1) = actContact.ID
+                        ReDim Preserve aContactIDs(aContactIDs.Length)
+                        aContactIDs(aContactIDs.Length - 1) = actContact.ID
                     End If
                 Next
             Next
-            cList.TaggedItems.AddRangeUnique(sContacts)
+            cList.TaggedItems.AddRangeUnique(aContactIDs)
             m_ACTApp.UILookupManager.LookupContactsSelected(m_ACTApp.ApplicationState.CurrentContactList.SortCriteria, cList)
             m_ACTApp.UIContactManager.ShowListView()
         Catch ex As Exception

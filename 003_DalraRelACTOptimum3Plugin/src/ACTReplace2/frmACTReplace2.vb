@@ -40,7 +40,7 @@ Public Class frmACTReplace2
         Dim ctGroupList As Act.Framework.Groups.GroupList
         Dim fdField As Act.Framework.MutableEntities.MutableEntityFieldDescriptor
         Dim i As Integer
-        Dim oCriteriatUnit As clPlugin.LookupCriteriaUnit
+        Dim oCriteriaUnit As clPlugin.LookupCriteriaUnit
         Try
 
             '//Zuweisen
@@ -175,8 +175,8 @@ GefundenFeld:
                     ElseIf optCompleteList.Checked And cbSuchen.Text <> "{0}" Then
                         ' In the complete list, a lookup first narrows the records to those
                         ' matching the search term, so that not every record is loaded.
-                        oCriteriatUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
-                        ctContactList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriatUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
+                        oCriteriaUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
+                        ctContactList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriaUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
                     ElseIf optCompleteList.Checked And cbSuchen.Text = "{0}" Then
                         ctContactList = m_ACTApp.ActFramework.Contacts.GetContacts(If(m_ACTApp.ApplicationState.CurrentContactList Is Nothing, Nothing, m_ACTApp.ApplicationState.CurrentContactList.SortCriteria))
                     End If
@@ -190,8 +190,8 @@ GefundenFeld:
                     If optCurrentList.Checked Then
                         ctGroupList = m_ACTApp.ApplicationState.CurrentGroupList
                     ElseIf optCompleteList.Checked And cbSuchen.Text <> "{0}" Then
-                        oCriteriatUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
-                        ctGroupList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriatUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
+                        oCriteriaUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
+                        ctGroupList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriaUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
                     ElseIf optCompleteList.Checked And cbSuchen.Text = "{0}" Then
                         ctGroupList = m_ACTApp.ActFramework.Groups.GetGroups(If(m_ACTApp.ApplicationState.CurrentGroupList Is Nothing, Nothing, m_ACTApp.ApplicationState.CurrentGroupList.SortCriteria))
                     End If
@@ -205,8 +205,8 @@ GefundenFeld:
                     If optCurrentList.Checked Then
                         ctCompanyList = m_ACTApp.ApplicationState.CurrentCompanyList
                     ElseIf optCompleteList.Checked And cbSuchen.Text <> "{0}" Then
-                        oCriteriatUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
-                        ctCompanyList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriatUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
+                        oCriteriaUnit = New clPlugin.LookupCriteriaUnit(cbSuchen.Text, CType(0, Act.Framework.Lookups.OperatorEnum), fdField)
+                        ctCompanyList = ACTReplaceClass.getListFromLookup(ACTReplaceClass.getLookup(lFormularMode, clPlugin.enmACTSuchModus.Exported, oCriteriaUnit.buildLookupCriteria(m_ACTApp.ActFramework)))
                     ElseIf optCompleteList.Checked And cbSuchen.Text = "{0}" Then
                         ctCompanyList = m_ACTApp.ActFramework.Companies.GetCompanies(If(m_ACTApp.ApplicationState.CurrentCompanyList Is Nothing, Nothing, m_ACTApp.ApplicationState.CurrentCompanyList.SortCriteria))
                     End If
@@ -269,7 +269,7 @@ GefundenFeld:
         Dim iCountAll As Integer
         Dim iWieOftGeaendert As Integer = 0
         Dim iDemoCount As Integer
-        Dim iCountChanged As Integer = 0
+        Dim iCountChecked As Integer = 0
 
         Dim sOldACTString As String
         Dim sNewACTString As String
@@ -280,7 +280,7 @@ GefundenFeld:
         ProgressBar.Minimum = 0
         ProgressBar.Maximum = iCountAll
 
-        lblStatus.Text = iCountChanged.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
+        lblStatus.Text = iCountChecked.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
 
         For i = 0 To List.Count - 1
 
@@ -297,9 +297,9 @@ GefundenFeld:
 
             ' This counts checked records, not changed ones. It goes from 1 to List.Count, which
             ' matches the progress bar range set above.
-            iCountChanged += 1
+            iCountChecked += 1
 
-            ProgressBar.Value = iCountChanged
+            ProgressBar.Value = iCountChecked
 
             '//Prüfen ob alter String in ACT enthalten ist
             If Not sOldACTString Is Nothing Then
@@ -338,7 +338,7 @@ GefundenFeld:
 
                     If m_Registration.RegistrierungsModus = RegistrationMode.Demo And iDemoCount >= 10 Then
                         bAbbruch = True
-                        lblStatus.Text = iCountChanged.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
+                        lblStatus.Text = iCountChecked.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
                         lblStatus.Text = lblStatus.Text & " - Demo Abbruch"
                         MsgBox(m_Res.GetTextMsg(clRes.enmResTextMsg.DemoAbbruchACTReplace), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
                         Close()
@@ -349,7 +349,7 @@ GefundenFeld:
             End If
 
 NichtErsetzt:
-            lblStatus.Text = iCountChanged.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
+            lblStatus.Text = iCountChecked.ToString & " von " & iCountAll.ToString & " geprüft (" & iWieOftGeaendert.ToString & " ersetzt)."
 
             ' The loop runs on the UI thread. Without DoEvents the Cancel button and Escape could
             ' never set bAbbruch during the run, and the progress bar and status label would not

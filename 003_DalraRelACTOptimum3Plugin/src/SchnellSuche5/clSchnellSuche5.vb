@@ -218,17 +218,17 @@ Namespace SchnellSuche5
 
                                 CFD(m_Configuration.optSuchFelder.Count() - 1) _
                                         = m_ACTApp.ActFramework.Contacts.GetContactFieldDescriptor( _
-                                                CType((frmSchnellSuche5.lvFelder.Items(lZähler).SubItems(1).Text), String), _
+                                                frmSchnellSuche5.lvFelder.Items(lZähler).SubItems(1).Text, _
                                                 True)
                             End If
                         Next
 
 
-                        Dim strZeichenkette As String = CStr(frmSchnellSuche5.cbSuche.Text)
+                        Dim strZeichenkette As String = frmSchnellSuche5.cbSuche.Text
 
                         ' Only spaces are trimmed, so "  Müller " becomes "Müller". Other
                         ' whitespace stays in the term.
-                        strZeichenkette = strZeichenkette.Trim(CType(" ", Char))
+                        strZeichenkette = strZeichenkette.Trim(" "c)
 
                         '---Suchausdruck (Phrase)
 
@@ -259,7 +259,7 @@ Namespace SchnellSuche5
                                 ' Splitting on a single space gives an empty entry for every extra
                                 ' space. For example, "Müller  Berlin" gives {"Müller", "",
                                 ' "Berlin"}. These empty entries are passed to removeItem with "".
-                                arrItems = removeItem(strZeichenkette.Split(CType(" ", Char)), "")
+                                arrItems = removeItem(strZeichenkette.Split(" "c), "")
 
                                 ' Leaving here skips the lookup, but the term was already added to
                                 ' the history above.
@@ -277,7 +277,7 @@ Namespace SchnellSuche5
 
                             ElseIf m_Configuration.lSchnellSucheModus = clConfigSchnellSuche5.enmSchnellSucheModus.AlleWoerter Then
 
-                                arrItems = removeItem(strZeichenkette.Split(CType(" ", Char)), "")
+                                arrItems = removeItem(strZeichenkette.Split(" "c), "")
 
                                 If arrItems Is Nothing Then Exit Sub
                                 If arrItems.Length = 0 Then Exit Sub
@@ -296,7 +296,7 @@ Namespace SchnellSuche5
                                     ' "Müller Berlin" becomes (Müller in any field) And (Berlin in
                                     ' any field).
                                     liLCU.UnitArray(lZähler) = New clPlugin.LookupCriteriaUnit( _
-                                            CType(arrItems(lZähler), String), _
+                                            arrItems(lZähler), _
                                             Act.Framework.Lookups.OperatorEnum.IsContaining, _
                                             CFD, _
                                             Act.Framework.Lookups.LogicalOperator.Or, _

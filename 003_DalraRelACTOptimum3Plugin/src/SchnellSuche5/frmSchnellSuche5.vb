@@ -103,17 +103,17 @@ Public Class frmSchnellSuche5
 
     Private Sub UpdateFieldSelectionToolTip()
         Dim _item As Windows.Forms.ListViewItem
-        Dim err_string As String = ""
+        Dim sSelectedFields As String = ""
 
         For Each _item In lvFelder.CheckedItems
-            err_string = err_string & _item.Text & ", "
+            sSelectedFields = sSelectedFields & _item.Text & ", "
         Next
 
         ' Drops the trailing ", ". With nothing checked, the text stays empty.
-        If err_string.Length > 0 Then err_string = err_string.Substring(0, err_string.Length - 2)
+        If sSelectedFields.Length > 0 Then sSelectedFields = sSelectedFields.Substring(0, sSelectedFields.Length - 2)
 
-        lblFeldAuswahl.Text = err_string
-        ToolTip.SetToolTip(lblFeldAuswahl, err_string)
+        lblFeldAuswahl.Text = sSelectedFields
+        ToolTip.SetToolTip(lblFeldAuswahl, sSelectedFields)
     End Sub
 
     Private Sub picBanner_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles picBanner.MouseHover
