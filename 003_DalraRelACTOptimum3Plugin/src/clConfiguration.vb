@@ -81,17 +81,17 @@ Imports System.Xml.Serialization
         conf_ACTRemote = New ACTRemote.clConfigACTRemote
 
         asSchnellSuche = New clAddonSettings
-        asSchnellSuche.changeRole = 4
+        asSchnellSuche.changeRole = clRoles.enmRoles.Browse
         asAutoNum = New clAddonSettings
-        asAutoNum.changeRole = 2
+        asAutoNum.changeRole = clRoles.enmRoles.Standard
         asACTPlus = New clAddonSettings
-        asACTPlus.changeRole = 4
+        asACTPlus.changeRole = clRoles.enmRoles.Browse
         asBrowserTab = New clAddonSettings
-        asBrowserTab.changeRole = 2
+        asBrowserTab.changeRole = clRoles.enmRoles.Standard
         asACTRemote = New clAddonSettings
-        asACTRemote.changeRole = 4
+        asACTRemote.changeRole = clRoles.enmRoles.Browse
         asACTReplace = New clAddonSettings
-        asACTReplace.changeRole = 1
+        asACTReplace.changeRole = clRoles.enmRoles.Manager
 
         ConfigFormWidth = 534
         ConfigFormHeight = 584
@@ -118,7 +118,7 @@ Imports System.Xml.Serialization
         Public Sub New()
             enabled = False
             ' The clConfiguration constructor overrides this role for each add-on.
-            changeRole = 2
+            changeRole = clRoles.enmRoles.Standard
         End Sub
 
     End Class

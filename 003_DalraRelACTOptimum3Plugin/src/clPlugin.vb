@@ -453,17 +453,17 @@ Public MustInherit Class clPlugin
     End Function
 
     ''' <summary>
-    ''' This uses the passed application, not the member of the same name, which the parameter
-    ''' hides. An unmatched region gives Nothing.
+    ''' This uses the passed application, not the member m_ACTApp. An unmatched region gives
+    ''' Nothing.
     ''' </summary>
-    Public Function getField(ByRef m_ACTApp As Act.UI.ActApplication, ByVal lRegion As enmRegion, ByVal sField As String) As Act.Framework.MutableEntities.MutableEntityFieldDescriptor
+    Public Function getField(ByRef ACTApp As Act.UI.ActApplication, ByVal lRegion As enmRegion, ByVal sField As String) As Act.Framework.MutableEntities.MutableEntityFieldDescriptor
         Select Case lRegion
             Case enmRegion.Contact
-                Return m_ACTApp.ActFramework.Contacts.GetContactFieldDescriptor(sField, True)
+                Return ACTApp.ActFramework.Contacts.GetContactFieldDescriptor(sField, True)
             Case enmRegion.Group
-                Return m_ACTApp.ActFramework.Groups.GetGroupFieldDescriptor(sField, True)
+                Return ACTApp.ActFramework.Groups.GetGroupFieldDescriptor(sField, True)
             Case enmRegion.Company
-                Return m_ACTApp.ActFramework.Companies.GetCompanyFieldDescriptor(sField, True)
+                Return ACTApp.ActFramework.Companies.GetCompanyFieldDescriptor(sField, True)
         End Select
     End Function
     ''' <summary>
@@ -723,20 +723,19 @@ Public MustInherit Class clPlugin
         ''' </summary>
         Public Function refreshItemCount() As Integer
             Dim iItemCount As Integer
-            Dim subItemCount As Integer
-            Dim iSubUnits As Integer
+            Dim i As Integer
             If Me.m_bIsItemArray Then
                 iItemCount = 0
-                For subItemCount = 0 To Me.m_ItemArray.Length - 1
-                    If Not Me.m_ItemArray(subItemCount) Is Nothing Then
+                For i = 0 To Me.m_ItemArray.Length - 1
+                    If Not Me.m_ItemArray(i) Is Nothing Then
                         iItemCount += 1
                     End If
                 Next
             Else
                 iItemCount = 0
-                For subItemCount = 0 To Me.m_UnitArray.Length - 1
-                    If Not Me.m_UnitArray(subItemCount) Is Nothing Then
-                        iItemCount += Me.m_UnitArray(subItemCount).refreshItemCount
+                For i = 0 To Me.m_UnitArray.Length - 1
+                    If Not Me.m_UnitArray(i) Is Nothing Then
+                        iItemCount += Me.m_UnitArray(i).refreshItemCount
                     End If
                 Next
             End If
@@ -878,7 +877,7 @@ Public MustInherit Class clPlugin
                 clone = New LookupCriteriaUnit(Me.m_UnitArray, Me.m_LogicalOperator, Me.m_Parent)
             End If
         End Function
-        Public Function buildLookupCriteria(ByRef m_ACTFramework As Act.Framework.ActFramework) As Act.Framework.Lookups.Criteria()
+        Public Function buildLookupCriteria(ByRef ACTFramework As Act.Framework.ActFramework) As Act.Framework.Lookups.Criteria()
 
             ' Counts must be fresh before the array is sized, because buildSubCriteria reads
             ' LastItemCount at every level.
@@ -890,7 +889,7 @@ Public MustInherit Class clPlugin
                 ' Example: an Or unit over A = (a1 And a2) and B = (b1) fills 3 slots. a1 gets 2
                 ' opening parentheses and And. a2 gets 1 closing parenthesis and Or. b1 gets 1
                 ' opening, 2 closing and Nothing. The result reads ((a1 And a2) Or (b1)).
-                Me.buildSubCriteria(Me, buildLookupCriteria, m_ACTFramework, 0, 0, 0, Nothing)
+                Me.buildSubCriteria(Me, buildLookupCriteria, ACTFramework, 0, 0, 0, Nothing)
             Else
                 Return Nothing
             End If
@@ -907,14 +906,13 @@ Public MustInherit Class clPlugin
         ''' carry the unit's own operator. This relies on LastItemCount having been refreshed for
         ''' the whole tree.
         ''' </summary>
-        Private Sub buildSubCriteria(ByRef CriteriaUnit As LookupCriteriaUnit, ByRef LookupCriteria() As Act.Framework.Lookups.Criteria, ByRef m_ACTFramework As Act.Framework.ActFramework, ByVal StartingIndex As Integer, ByVal LeftParenthesis As Byte, ByVal RightParenthesis As Byte, ByVal NextLogicalOperator As LogicalOperator)
+        Private Sub buildSubCriteria(ByRef CriteriaUnit As LookupCriteriaUnit, ByRef LookupCriteria() As Act.Framework.Lookups.Criteria, ByRef ACTFramework As Act.Framework.ActFramework, ByVal StartingIndex As Integer, ByVal LeftParenthesis As Byte, ByVal RightParenthesis As Byte, ByVal NextLogicalOperator As LogicalOperator)
             Dim i As Integer
             Dim j As Integer
             If Not CriteriaUnit Is Nothing Then
                 If Not CriteriaUnit.LastItemCount = 0 Then
                     If CriteriaUnit.bIsItemArray Then
                         j = 0
-                        Dim iSubItems As Integer
 
                         For i = 0 To CriteriaUnit.ItemArray.Length - 1
                             If CriteriaUnit.ItemArray(i) Is Nothing = False Then
@@ -923,30 +921,28 @@ Public MustInherit Class clPlugin
                                 ' non-Nothing items, so Nothing entries leave no gaps in the
                                 ' output.
                                 If CriteriaUnit.LastItemCount > 1 Then
-                                    iSubItems = j
-                                    Select Case iSubItems
+                                    Select Case j
                                         Case 0
-                                            LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(CriteriaUnit.LogicalOperator, LeftParenthesis + 1, 0, getColumn(m_ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
+                                            LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(CriteriaUnit.LogicalOperator, LeftParenthesis + 1, 0, getColumn(ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
                                         ' This matches only when j reaches the last non-Nothing
                                         ' item. Case 0 is tested first, but with more than one
                                         ' item the two cannot coincide.
                                         Case CriteriaUnit.LastItemCount - 1
-                                            LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(NextLogicalOperator, 0, RightParenthesis + 1, getColumn(m_ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
+                                            LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(NextLogicalOperator, 0, RightParenthesis + 1, getColumn(ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
                                         Case Else
-                                            LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(CriteriaUnit.LogicalOperator, 0, 0, getColumn(m_ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
+                                            LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(CriteriaUnit.LogicalOperator, 0, 0, getColumn(ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
                                     End Select
                                     j += 1
                                 Else
                                     ' A single item takes both the inherited parentheses and the
                                     ' outer operator, so a lone criterion still closes what its
                                     ' parents opened.
-                                    LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(NextLogicalOperator, LeftParenthesis + 1, RightParenthesis + 1, getColumn(m_ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
+                                    LookupCriteria(StartingIndex + j) = New Act.Framework.Lookups.Criteria(NextLogicalOperator, LeftParenthesis + 1, RightParenthesis + 1, getColumn(ACTFramework, CriteriaUnit.ItemArray(i).Field), CriteriaUnit.ItemArray(i).Operator, CriteriaUnit.ItemArray(i).Value)
                                 End If
                             End If
                         Next
                     Else
                         j = 0
-                        Dim iSubItems As Integer
                         For i = 0 To CriteriaUnit.UnitArray.Length - 1
                             If Not CriteriaUnit.UnitArray(i) Is Nothing Then
                                 ' Empty child units take no slots and no parentheses. This matches
@@ -956,27 +952,26 @@ Public MustInherit Class clPlugin
                                     ' non-empty one. It gets both parentheses plus one and the
                                     ' outer operator, because it stands for the whole unit.
                                     If CriteriaUnit.LastItemCount <> CriteriaUnit.UnitArray(i).LastItemCount Then
-                                        iSubItems = j
-                                        Select Case iSubItems
+                                        Select Case j
                                             Case 0
                                                 ' First non-empty child: j is 0 here, so
                                                 ' StartingIndex alone is its start. It opens the
                                                 ' outer parentheses and ends with this unit's
                                                 ' operator, which links it to the next child.
-                                                Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, m_ACTFramework, StartingIndex, LeftParenthesis + 1, 0, CriteriaUnit.LogicalOperator)
+                                                Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, ACTFramework, StartingIndex, LeftParenthesis + 1, 0, CriteriaUnit.LogicalOperator)
                                             ' This is true when the child's items end exactly at
                                             ' the end of the unit's range, i.e. it is the last
                                             ' non-empty child.
                                             Case CriteriaUnit.LastItemCount - CriteriaUnit.UnitArray(i).LastItemCount
-                                                Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, m_ACTFramework, StartingIndex + j, 0, RightParenthesis + 1, NextLogicalOperator)
+                                                Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, ACTFramework, StartingIndex + j, 0, RightParenthesis + 1, NextLogicalOperator)
                                             Case Else
-                                                Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, m_ACTFramework, StartingIndex + j, 0, 0, CriteriaUnit.LogicalOperator)
+                                                Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, ACTFramework, StartingIndex + j, 0, 0, CriteriaUnit.LogicalOperator)
                                         End Select
                                         ' Advance by the child's item count so the next child
                                         ' starts after its slots.
                                         j += CriteriaUnit.UnitArray(i).LastItemCount
                                     Else
-                                        Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, m_ACTFramework, StartingIndex, LeftParenthesis + 1, RightParenthesis + 1, NextLogicalOperator)
+                                        Me.buildSubCriteria(CriteriaUnit.UnitArray(i), LookupCriteria, ACTFramework, StartingIndex, LeftParenthesis + 1, RightParenthesis + 1, NextLogicalOperator)
                                     End If
                                 End If
                             End If
@@ -989,13 +984,13 @@ Public MustInherit Class clPlugin
         ''' <summary>
         ''' Matching is by exact runtime type name. Any other descriptor type yields Nothing.
         ''' </summary>
-        Private Function getColumn(ByRef m_ACTFramework As Act.Framework.ActFramework, ByVal Field As Act.Framework.MutableEntities.MutableEntityFieldDescriptor) As Act.Framework.Lookups.CriteriaColumn
+        Private Function getColumn(ByRef ACTFramework As Act.Framework.ActFramework, ByVal Field As Act.Framework.MutableEntities.MutableEntityFieldDescriptor) As Act.Framework.Lookups.CriteriaColumn
             If Field.GetType.ToString = "Act.Framework.Contacts.ContactFieldDescriptor" Then
-                Return m_ACTFramework.Lookups.GetCriteriaColumn(CType(Field, Act.Framework.Contacts.ContactFieldDescriptor))
+                Return ACTFramework.Lookups.GetCriteriaColumn(CType(Field, Act.Framework.Contacts.ContactFieldDescriptor))
             ElseIf Field.GetType.ToString = "Act.Framework.Groups.GroupFieldDescriptor" Then
-                Return m_ACTFramework.Lookups.GetCriteriaColumn(CType(Field, Act.Framework.Groups.GroupFieldDescriptor))
+                Return ACTFramework.Lookups.GetCriteriaColumn(CType(Field, Act.Framework.Groups.GroupFieldDescriptor))
             ElseIf Field.GetType.ToString = "Act.Framework.Companies.CompanyFieldDescriptor" Then
-                Return m_ACTFramework.Lookups.GetCriteriaColumn(CType(Field, Act.Framework.Companies.CompanyFieldDescriptor))
+                Return ACTFramework.Lookups.GetCriteriaColumn(CType(Field, Act.Framework.Companies.CompanyFieldDescriptor))
             End If
         End Function
     End Class

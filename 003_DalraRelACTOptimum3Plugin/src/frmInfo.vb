@@ -22,14 +22,10 @@ Public Class frmInfo
     Private Sub frmInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim oAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim oCopyright As System.Reflection.AssemblyCopyrightAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Reflection.AssemblyCopyrightAttribute)), System.Reflection.AssemblyCopyrightAttribute)
-        Dim oDescription As System.Reflection.AssemblyDescriptionAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Reflection.AssemblyDescriptionAttribute)), System.Reflection.AssemblyDescriptionAttribute)
         Dim oCompany As System.Reflection.AssemblyCompanyAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Reflection.AssemblyCompanyAttribute)), System.Reflection.AssemblyCompanyAttribute)
-        Dim oTrademark As System.Reflection.AssemblyTrademarkAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Reflection.AssemblyTrademarkAttribute)), System.Reflection.AssemblyTrademarkAttribute)
         Dim oProduct As System.Reflection.AssemblyProductAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Reflection.AssemblyProductAttribute)), System.Reflection.AssemblyProductAttribute)
-        Dim oTitle As System.Reflection.AssemblyTitleAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Reflection.AssemblyTitleAttribute)), System.Reflection.AssemblyTitleAttribute)
         Dim oGUID As System.Runtime.InteropServices.GuidAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Runtime.InteropServices.GuidAttribute)), System.Runtime.InteropServices.GuidAttribute)
         Dim oPDB As System.Diagnostics.DebuggableAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.Diagnostics.DebuggableAttribute)), System.Diagnostics.DebuggableAttribute)
-        Dim oCLS As System.CLSCompliantAttribute = CType(Attribute.GetCustomAttribute(oAsm, GetType(System.CLSCompliantAttribute)), System.CLSCompliantAttribute)
         Me.Text = String.Format("Info über {0} {1}", oCompany.Company, oProduct.Product)
         lblProdukt.Text = oProduct.Product
         txtVersion.Text = String.Format("Version {0}", oAsm.GetName.Version.ToString)

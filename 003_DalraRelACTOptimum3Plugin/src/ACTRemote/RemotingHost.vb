@@ -72,7 +72,7 @@ Public Class RemotingHost
 
       Try
         'Den erstellten ServerChannel für das Remoting registrieren
-        ChannelServices.RegisterChannel(CType(m_oServerChannel, IChannel))
+        ChannelServices.RegisterChannel(m_oServerChannel)
       Catch ex As Exception
         'Die Methode SetError hat Sicherheitsnetzabfragen. Der übergebene Wert
         'wird nur in [Me.MessageText] übernommen, wenn [Me.ErrorOccured] = False
@@ -83,7 +83,7 @@ Public Class RemotingHost
       Try
         'Objekt-Referenz für Marshaling und somit Verfügbarkeit dieses hier
         'erstellten Objektes aus anderer Instanz heraus
-        m_oRemotingObjectRef = RemotingServices.Marshal(CType(m_oRemotingObject, MarshalByRefObject), m_sRemotingServerObjectName)
+        m_oRemotingObjectRef = RemotingServices.Marshal(m_oRemotingObject, m_sRemotingServerObjectName)
       Catch ex As Exception
         'Die Methode SetError hat Sicherheitsnetzabfragen. Der übergebene Wert
         'wird nur in [Me.MessageText] übernommen, wenn [Me.ErrorOccured] = False
@@ -102,14 +102,14 @@ Public Class RemotingHost
 RemotingObjectCloseup:
 
     If m_oRemotingObjectRef IsNot Nothing Then
-      RemotingServices.Disconnect(CType(m_oRemotingObject, MarshalByRefObject))
+      RemotingServices.Disconnect(m_oRemotingObject)
       m_oRemotingObjectRef = Nothing
     End If
 
     If m_oServerChannel IsNot Nothing Then
       If ChannelServices.GetChannel(m_sServerChannelName) IsNot Nothing Then
         Try
-          ChannelServices.UnregisterChannel(CType(m_oServerChannel, IChannel))
+          ChannelServices.UnregisterChannel(m_oServerChannel)
         Catch ex As Exception
         End Try
       End If
@@ -123,13 +123,13 @@ RemotingObjectCloseup:
     If Me.IsActive Then
 
       If m_oRemotingObjectRef IsNot Nothing Then
-        RemotingServices.Disconnect(CType(m_oRemotingObject, MarshalByRefObject))
+        RemotingServices.Disconnect(m_oRemotingObject)
         m_oRemotingObjectRef = Nothing
       End If
 
       If m_oServerChannel IsNot Nothing Then
         If ChannelServices.GetChannel(m_sServerChannelName) IsNot Nothing Then
-          ChannelServices.UnregisterChannel(CType(m_oServerChannel, IChannel))
+          ChannelServices.UnregisterChannel(m_oServerChannel)
         End If
         m_oServerChannel = Nothing
       End If
@@ -198,7 +198,7 @@ RemotingObjectCloseup:
       End If
 
       'Sicher ist sicher ;-)
-      If RemotingServices.GetObjectUri(CType(m_oRemotingObject, MarshalByRefObject)).Length = 0 Then
+      If RemotingServices.GetObjectUri(m_oRemotingObject).Length = 0 Then
         Return False
       End If
 
@@ -235,19 +235,15 @@ RemotingObjectCloseup:
 
       If Me.IsActive Then
 
-        Dim oServerChannel As TcpServerChannel = m_oServerChannel
-
         sResult &= "ServerChannel" & vbCrLf
-        sResult &= "Name: " & oServerChannel.ChannelName & vbCrLf
-        sResult &= "Data: " & oServerChannel.ChannelData.ToString & vbCrLf
-        sResult &= "Priority: " & oServerChannel.ChannelPriority.ToString & vbCrLf
-        sResult &= "Uri: " & oServerChannel.GetChannelUri & vbCrLf
+        sResult &= "Name: " & m_oServerChannel.ChannelName & vbCrLf
+        sResult &= "Data: " & m_oServerChannel.ChannelData.ToString & vbCrLf
+        sResult &= "Priority: " & m_oServerChannel.ChannelPriority.ToString & vbCrLf
+        sResult &= "Uri: " & m_oServerChannel.GetChannelUri & vbCrLf
 
-        For Each oUrl As String In oServerChannel.GetUrlsForUri(oServerChannel.GetChannelUri)
+        For Each oUrl As String In m_oServerChannel.GetUrlsForUri(m_oServerChannel.GetChannelUri)
           sResult &= "Url: " & oUrl & vbCrLf
         Next
-
-        oServerChannel = Nothing
 
       End If
 
@@ -263,10 +259,9 @@ RemotingObjectCloseup:
   Public Function GetRemotingURL() As String
     Dim oRegKey As RegistryKey
     Dim sRegKey As String = "SOFTWARE\DalraRel\ACTRemote"
-    Dim sRegValue As String = sRegValueRemotingURL
     oRegKey = Registry.CurrentUser.OpenSubKey(sRegKey)
     If Not oRegKey Is Nothing Then
-      Dim sValue As String = oRegKey.GetValue(sRegValue, "")
+      Dim sValue As String = oRegKey.GetValue(sRegValueRemotingURL, "")
       oRegKey.Close()
       Return sValue
     Else
