@@ -421,15 +421,15 @@ Module ModMain
   Private Function getACTInstallationFolder() As String
 
     'Pfad feststellen, wo ACT! installiert ist
-    Dim expository As RegistryKey
-    Dim registerPath As String = "SOFTWARE\ACT\Install"
-    Dim iniEntrylabel As String = "InstallPath"
+    Dim oRegKey As RegistryKey
+    Dim sRegKeyPath As String = "SOFTWARE\ACT\Install"
+    Dim sRegValueName As String = "InstallPath"
     ' Returns "" if the key or the value is missing. Main then fails on Directory.Exists.
-    expository = Registry.LocalMachine.OpenSubKey(registerPath)
-    If (expository Is Nothing = False) Then
+    oRegKey = Registry.LocalMachine.OpenSubKey(sRegKeyPath)
+    If (oRegKey Is Nothing = False) Then
       'übergebene Registry war korrekt geöffnet worden und nicht Nothing
-      Dim sInstallPath As String = CType(expository.GetValue(iniEntrylabel, ""), String)
-      expository.Close()
+      Dim sInstallPath As String = CType(oRegKey.GetValue(sRegValueName, ""), String)
+      oRegKey.Close()
       Return sInstallPath
     End If
 
