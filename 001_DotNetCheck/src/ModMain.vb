@@ -92,19 +92,19 @@ Module ModMain
         ' --- Aufruf mit Setzen der Config ---
 
         'Ermittlung, welche Version von Microsoft .Net Framework benötigt wird
-        Dim sPluginFolder As String = ""
-        sPluginFolder = getACTInstallationFolder()
-        If (Directory.Exists(sPluginFolder) = False) Then
+        Dim sACTFolder As String = ""
+        sACTFolder = getACTInstallationFolder()
+        If (Directory.Exists(sACTFolder) = False) Then
           DumpError(m_Res.GetText(Res.Text.ErrNoACTInstallationFolder))
           iReturnCode = 1
         Else
-          DumpMsg(m_Res.GetText(Res.Text.MsgACTInstallPath, sPluginFolder))
+          DumpMsg(m_Res.GetText(Res.Text.MsgACTInstallPath, sACTFolder))
 
           Dim sVersion As String = ""
-          sVersion = getActVersion(sPluginFolder)
+          sVersion = getActVersion(sACTFolder)
           If (sVersion.Length = 0) Then
 
-            DumpError(m_Res.GetText(Res.Text.ErrNoACTApplicationVersion, sPluginFolder))
+            DumpError(m_Res.GetText(Res.Text.ErrNoACTApplicationVersion, sACTFolder))
             iReturnCode = 1
           Else
             DumpMsg(m_Res.GetText(Res.Text.MsgACTVersion, sVersion))
