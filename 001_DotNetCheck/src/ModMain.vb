@@ -202,7 +202,7 @@ Module ModMain
   Private Sub DumpError(ByVal ErrorText As String)
     Console.WriteLine()
     ' After the message it waits 1 s, then another 3 s in DumpEnter. No key press is read.
-    Console.WriteLine(m_Res.GetText(Res.Text.WordError) & ": {0}", CObj(ErrorText))
+    Console.WriteLine(m_Res.GetText(Res.Text.WordError) & ": {0}", ErrorText)
     Console.WriteLine()
     System.Threading.Thread.Sleep(1000)
 
