@@ -58,12 +58,12 @@ Module ModuleMain
     End Sub
 
     Private Function MainDomain_AssemblyResolve(ByVal sender As Object, ByVal args As System.ResolveEventArgs) As System.Reflection.Assembly Handles MainDomain.AssemblyResolve
-        Dim isAssemblyName As String
+        Dim sAssemblyName As String
         Dim i As Integer
         Dim sFileName As String
         Dim sCurrentFolderName As String
 
-        isAssemblyName = args.Name.Split(","c)(0)
+        sAssemblyName = args.Name.Split(","c)(0)
 
         ' Folders are probed in the order they were added and the first existing file wins; an
         ' empty entry ends the search with Nothing.
@@ -74,7 +74,7 @@ Module ModuleMain
                 Exit Function
             Else
                 '// Search for assembly exact name
-                sFileName = String.Format("{0}\{1}.dll", sCurrentFolderName, isAssemblyName)
+                sFileName = String.Format("{0}\{1}.dll", sCurrentFolderName, sAssemblyName)
                 If File.Exists(sFileName) = True Then
                     Return Assembly.LoadFile(sFileName)
                 End If
