@@ -15,7 +15,6 @@ Module ModuleMain
         '// Sicherstllen, das die Assemblies im Programdir gefunden werden
         '// Dies wird benötigt, da z. Z. keine Assemblies im GAC installiert werden
 
-        Dim p_Dir As String = Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location)
         Dim ACTEinst As ACTApp
 
         ACTEinst = New ACTApp
