@@ -214,9 +214,9 @@ Public Class FormStatus
             PrintStatus(m_ErrorMessage)
         Else
             If Args.Length = 0 Then
-                Dim executingAssembly As System.Reflection.Assembly = System.Reflection.Assembly.GetCallingAssembly()
-                Dim ca As System.Reflection.AssemblyCopyrightAttribute = CType(System.Attribute.GetCustomAttribute(executingAssembly, GetType(System.Reflection.AssemblyCopyrightAttribute)), System.Reflection.AssemblyCopyrightAttribute)
-                Dim pa As System.Reflection.AssemblyProductAttribute = CType(System.Attribute.GetCustomAttribute(executingAssembly, GetType(System.Reflection.AssemblyProductAttribute)), System.Reflection.AssemblyProductAttribute)
+                Dim callingAssembly As System.Reflection.Assembly = System.Reflection.Assembly.GetCallingAssembly()
+                Dim ca As System.Reflection.AssemblyCopyrightAttribute = CType(System.Attribute.GetCustomAttribute(callingAssembly, GetType(System.Reflection.AssemblyCopyrightAttribute)), System.Reflection.AssemblyCopyrightAttribute)
+                Dim pa As System.Reflection.AssemblyProductAttribute = CType(System.Attribute.GetCustomAttribute(callingAssembly, GetType(System.Reflection.AssemblyProductAttribute)), System.Reflection.AssemblyProductAttribute)
                 PrintStatus(String.Format("{0} - {1}", pa.Product, System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString))
                 PrintStatus(ca.Copyright)
                 PrintStatus(String.Empty)
