@@ -133,8 +133,7 @@ Public MustInherit Class ErrorManager
 
     Public ReadOnly Property ErrorMessage() As String
         Get
-            Dim s As String = m_sErrorMessage
-            Return s
+            Return m_sErrorMessage
         End Get
     End Property
 
