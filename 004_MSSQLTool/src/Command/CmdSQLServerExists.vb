@@ -91,14 +91,14 @@ Namespace Command
         End Function
 
         Private Function ACT7SQLInstanceInstalled() As Boolean
-            Dim sSQLExecuteable As String
+            Dim sSQLExecutable As String
             Dim sKeyName As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Microsoft SQL Server\ACT7\Setup"
             Dim sInstancePath As String
             Dim sValueName As String = "SQLPath"
             sInstancePath = String.Empty
-            Dim sExecuteableFile As String
+            Dim sExecutableFile As String
             Dim sBinnDirectory As String = "binn"
-            sExecuteableFile = "sqlservr.exe"
+            sExecutableFile = "sqlservr.exe"
 
             ACT7SQLInstanceInstalled = False
 
@@ -123,9 +123,9 @@ Namespace Command
             End If
 
             'Need to check if the instance has a SQLExecuteable
-            sSQLExecuteable = sInstancePath & Path.DirectorySeparatorChar & sBinnDirectory & Path.DirectorySeparatorChar & sExecuteableFile
-            If Not File.Exists(sSQLExecuteable) Then
-                m_oErr.Add(ResCommand.ErrCouldNotFindFile, sSQLExecuteable)
+            sSQLExecutable = sInstancePath & Path.DirectorySeparatorChar & sBinnDirectory & Path.DirectorySeparatorChar & sExecutableFile
+            If Not File.Exists(sSQLExecutable) Then
+                m_oErr.Add(ResCommand.ErrCouldNotFindFile, sSQLExecutable)
                 m_oErr.Add(ResCommand.ErrCouldNotFindACTSQLServerInstanz)
                 Exit Function
             End If
