@@ -76,7 +76,7 @@ Namespace Common
 		' matching argument throws a FormatException.
 		m_sErrorMessage = m_sErrorMessage & vbNewLine & String.Format(Message, Args)
 		If CurrentException IsNot Nothing Then m_sErrorMessage = m_sErrorMessage & vbNewLine & CurrentException.Message
-		If SubError IsNot Nothing Then m_sErrorMessage = m_sErrorMessage & vbNewLine & CStr(SubError.Message)
+		If SubError IsNot Nothing Then m_sErrorMessage = m_sErrorMessage & vbNewLine & SubError.Message
 	End Sub
 #End Region
 #End Region
