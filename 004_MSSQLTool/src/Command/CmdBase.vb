@@ -48,7 +48,6 @@ Namespace Command
         ''' <returns>True if database state was found.</returns>
         ''' <remarks>Database state can be empty on return without an error.</remarks>
         Protected Function TryGetDatabaseStatus(ByVal DatabaseName As String, ByRef DatabaseState As String) As Boolean
-            Dim iLine As Integer
 
             TryGetDatabaseStatus = False
 
@@ -83,7 +82,6 @@ Namespace Command
             End If
 
             Try
-                iLine = 0
                 ' When no row matches, the loop never runs, the state stays empty and the function
                 ' still returns True. Callers read an empty state as "database does not exist". If
                 ' several rows came back, the last one would win.
@@ -91,7 +89,6 @@ Namespace Command
                     DatabaseState = m_oDataReader.GetString(0)
                     PrintStatus(ResCommand.MsgStatusOfDatabaseIs, DatabaseName, DatabaseState)
 
-                    iLine += 1
                 End While
             Catch ex As Exception
                 m_oErr.Add(ex, _
