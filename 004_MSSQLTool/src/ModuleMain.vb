@@ -18,7 +18,7 @@ Module ModuleMain
 
 
         'declare variables
-        Dim objManager As Manager = New Manager
+        Dim objManager As Manager
         Dim intReturnValue As Integer
 
         intReturnValue = 0
