@@ -191,7 +191,7 @@ Namespace Remote
         ''' </summary>
         Public Function ChangeCurrentView(ByVal View As enmACTViews) As Boolean
             Return OnUI(Function()
-                            Dim fw As Act.Framework.ActFramework = Framework()
+                            Framework()
                             Select Case View
                                 Case enmACTViews.ContactDetail : m_ACTApp.UIContactManager.ShowDetailView()
                                 Case enmACTViews.ContactList : m_ACTApp.UIContactManager.ShowListView()
