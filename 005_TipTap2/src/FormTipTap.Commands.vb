@@ -83,24 +83,24 @@ Partial Public Class FormTipTap
 			' Editing the configuration ends by calling this method again, so the prompt and
 			' dialog repeat until a device name is set.
 			Me.DoCommandEditConfiguration(ConfigurationTab.TAPI)
-			btnActivate.ImageIndex = 1
+			btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated
 			btnActivate.Pushed = False
 		Else
 			m_Tapi.Activate(g_Configuration.Tapi.DeviceName)
 			If Not m_Tapi.IsActive Then
-				btnActivate.ImageIndex = 1
+				btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated
 				btnActivate.Pushed = False
 				MsgBox(m_Tapi.ErrorMessage, MsgBoxStyle.Exclamation)
 			Else
 				btnActivate.Pushed() = True
-				btnActivate.ImageIndex = 0
+				btnActivate.ImageIndex = TipTapBtnIcon.IsActivated
 			End If
 		End If
 	End Sub
 
 	Private Sub DoCommandDectivateTAPI()
 		m_Tapi.Deactivate()
-		btnActivate.ImageIndex = 1
+		btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated
 		btnActivate.Pushed = False
 	End Sub
 

@@ -59,7 +59,7 @@ Partial Public Class FormTipTap
 					MsgBox(m_Tapi.ErrorMessage)
 				End If
 				btnHoldOrUnholdCall.Pushed = True
-				btnHoldOrUnholdCall.ImageIndex = 10
+				btnHoldOrUnholdCall.ImageIndex = TipTapBtnIcon.HoldOnCallAktiv
 				btnHoldOrUnholdCall.ToolTipText = g_Res.GetText(GlobalRes.Text.Call_Hold)
 
 			Case CallHistoryItemStates.OnHold
@@ -68,7 +68,7 @@ Partial Public Class FormTipTap
 					MsgBox(m_Tapi.ErrorMessage)
 				End If
 				btnHoldOrUnholdCall.Pushed = False
-				btnHoldOrUnholdCall.ImageIndex = 11
+				btnHoldOrUnholdCall.ImageIndex = TipTapBtnIcon.HoldOnCallDeaktiv
 				btnHoldOrUnholdCall.ToolTipText = g_Res.GetText(GlobalRes.Text.Call_Unhold)
 
 		End Select
@@ -206,20 +206,20 @@ Partial Public Class FormTipTap
 
 		btnAnswerOrDropCall.Visible = (oCallItem.CallState = CallHistoryItemStates.Connected Or oCallItem.CallState = CallHistoryItemStates.NewOutgoing Or oCallItem.CallState = CallHistoryItemStates.NewIncoming)
 		If oCallItem.CallState = CallHistoryItemStates.NewIncoming Then
-			btnAnswerOrDropCall.ImageIndex = 8
+			btnAnswerOrDropCall.ImageIndex = TipTapBtnIcon.AnswerCall
 			btnAnswerOrDropCall.ToolTipText = g_Res.GetText(GlobalRes.Text.Call_Answer)
 		Else
-			btnAnswerOrDropCall.ImageIndex = 9
+			btnAnswerOrDropCall.ImageIndex = TipTapBtnIcon.DropCall
 			btnAnswerOrDropCall.ToolTipText = g_Res.GetText(GlobalRes.Text.Call_Drop)
 		End If
 
 		' Hold is offered only when the state allows it and the TAPI line supports holding.
 		btnHoldOrUnholdCall.Visible = ((oCallItem.CallState = CallHistoryItemStates.Connected Or oCallItem.CallState = CallHistoryItemStates.OnHold) And m_Tapi.CanHoldCall)
 		If oCallItem.CallState = CallHistoryItemStates.OnHold Then
-			btnHoldOrUnholdCall.ImageIndex = 10
+			btnHoldOrUnholdCall.ImageIndex = TipTapBtnIcon.HoldOnCallAktiv
 			btnHoldOrUnholdCall.ToolTipText = g_Res.GetText(GlobalRes.Text.Call_Unhold)
 		Else
-			btnHoldOrUnholdCall.ImageIndex = 11
+			btnHoldOrUnholdCall.ImageIndex = TipTapBtnIcon.HoldOnCallDeaktiv
 			btnHoldOrUnholdCall.ToolTipText = g_Res.GetText(GlobalRes.Text.Call_Hold)
 		End If
 		btnHoldOrUnholdCall.Pushed = (oCallItem.CallState = CallHistoryItemStates.OnHold)
@@ -357,7 +357,7 @@ OUT_EXIT:
 	Private Sub ToolBar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar.ButtonClick
 		If e.Button Is btnActivate Then
 			' The button image doubles as the state: image 1 means TAPI is inactive.
-			If btnActivate.ImageIndex = 1 Then DoCommandActivateTAPI() Else DoCommandDectivateTAPI()
+			If btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated Then DoCommandActivateTAPI() Else DoCommandDectivateTAPI()
 		End If
 		If e.Button Is btnEditConfiguration Then DoCommandEditConfiguration(Configuration.ConfigurationTab.TAPI)
 		If e.Button Is btnReset Then DoCommandResetTipTap()
