@@ -25,10 +25,10 @@ Public Class ACTApplication
     Private Const cACTSQLInstanceName As String = "ACT7"
 
     ''' <summary>
-    ''' WQL condition inserted into the Win32_Process query in GetProcesssID.
+    ''' WQL condition inserted into the Win32_Process query in GetProcessID.
     ''' </summary>
-    Private Const cACTProccessQueryCondition As String = "Name = ""act7.exe"" or Name = ""act8.exe"" or Name = ""act!.exe"" or Name = ""actsage.exe"""
-    Private Const cACTProccessNameList As String = "act7.exe,act8.exe,act!.exe,actsage.exe"
+    Private Const cACTProcessQueryCondition As String = "Name = ""act7.exe"" or Name = ""act8.exe"" or Name = ""act!.exe"" or Name = ""actsage.exe"""
+    Private Const cACTProcessNameList As String = "act7.exe,act8.exe,act!.exe,actsage.exe"
 
     Private Const cACTInstallationRegKey As String = "SOFTWARE\ACT\Install"
     Private Const cACTInstallationRegValue As String = "InstallPath"
@@ -508,14 +508,14 @@ Public Class ACTApplication
         Dim iID As Integer
 
         'Alten Test per WMI
-        iID = GetProcesssID(cACTProccessQueryCondition, System.Environment.UserName)
+        iID = GetProcessID(cACTProcessQueryCondition, System.Environment.UserName)
 
         ' Fall back to the plain process list only when the WMI path reported an error. A WMI
         ' search that simply finds no matching process owned by this user returns 0 without an
         ' error, so the fallback does not run. GetResultFromWMIQuery returning Nothing shows a
         ' message box and sets the error, so the fallback runs in that case.
         If iID = 0 AndAlso HasAnError Then
-            iID = GetProcesssIDSimple(cACTProccessNameList)
+            iID = GetProcessIDSimple(cACTProcessNameList)
             If iID <> 0 Then
                 ' The WMI error is cleared only when the fallback finds a process; otherwise it
                 ' stays visible to callers of IsACTRunning.
@@ -562,7 +562,7 @@ Public Class ACTApplication
         Return proc
     End Function
 
-    Private Function GetProcesssIDSimple(ByVal ProcessNames As String) As Integer
+    Private Function GetProcessIDSimple(ByVal ProcessNames As String) As Integer
         Dim colMProcesses() As Process
         Dim i As Integer
         Dim sProcessName As String
@@ -620,7 +620,7 @@ Public Class ACTApplication
         Return colMProcesses
     End Function
 
-    Private Function GetProcesssID(ByVal sWhereClause As String, ByVal UserName As String) As Integer
+    Private Function GetProcessID(ByVal sWhereClause As String, ByVal UserName As String) As Integer
         Dim colMProcess As ManagementObjectCollection
         Dim oMProcess As ManagementObject
         ' GetOwner writes the user name into element 0 and the domain into element 1 of this

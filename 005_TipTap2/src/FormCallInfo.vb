@@ -105,14 +105,14 @@ Public Class FormCallInfo
         '===> Phase 1 vorbereiten: Hochfliegen
         'Erst mal ein nettes Array erstellen, um die Animation zu unterstützen.
         'Hier gibt es yValue-Werte, die die Funktion y = x ^ 1/e abbilden.
-        ReDim m_aPosition(cMaxCountPostions - 1)
+        ReDim m_aPosition(cMaxCountPositions - 1)
         Dim yIndex As Double = m_lHideTop
-        Dim cMaxPosIndex As Double = cMaxCountPostions
+        Dim cMaxPosIndex As Double = cMaxCountPositions
         Dim e As Double = 1 / 2
         Dim xValue As Double = 1
         Dim yDelta As Double = m_lHideTop - m_lVisibleTop
         ' This loop borrows m_lIndex, and the Start phase resets it to 0.
-        For m_lIndex = 0 To cMaxCountPostions - 1
+        For m_lIndex = 0 To cMaxCountPositions - 1
             ' Top = hideTop - sqrt(i/10) * delta gives fast steps that slow near the top. With
             ' hideTop 1200 and delta 280, i=1 gives 1111 and i=9 gives 934. No entry equals
             ' m_lVisibleTop, and the hold phase sets that position.
@@ -235,7 +235,7 @@ Public Class FormCallInfo
                 ' m_lIndex hochzählen (max. Array-Länge).
                 Me.Top = CInt(m_aPosition(m_lIndex))
                 m_lIndex += 1
-                If m_lIndex >= cMaxCountPostions Then
+                If m_lIndex >= cMaxCountPositions Then
                     Me.TimerPopUp.Interval = 100
                     m_BlendPhase = BlendPhase.Stop
                     ' PoppedUp fires once, when the slide-in ends and before the hold time starts.
@@ -258,7 +258,7 @@ Public Class FormCallInfo
                 ' PopUp keeps the count between 1 and 30, so the count-down always reaches 0.
                 If m_lDisplaySeconds = 0 Then
                     ' Slide-out replays the slide-in positions from last to first.
-                    m_lIndex = cMaxCountPostions - 1
+                    m_lIndex = cMaxCountPositions - 1
                     m_BlendPhase = BlendPhase.MoveOut
                 End If
 
@@ -296,7 +296,7 @@ Public Class FormCallInfo
         ' This relies on the enum order Start < MoveIn < Stop. A click in any of these jumps to
         ' slide-out, while a click during MoveOut lets it continue.
         If m_BlendPhase <= BlendPhase.Stop Then
-            m_lIndex = cMaxCountPostions - 1
+            m_lIndex = cMaxCountPositions - 1
             m_BlendPhase = BlendPhase.MoveOut
             Me.TimerPopUp.Interval = 100
         End If
@@ -311,7 +311,7 @@ Public Class FormCallInfo
     ''' <summary>
     ''' This is the array length and the number of slide steps, each cMoveIntervall ms apart.
     ''' </summary>
-    Private cMaxCountPostions As Integer = 10
+    Private cMaxCountPositions As Integer = 10
     Private cMoveIntervall As Integer = 50
 
 

@@ -793,8 +793,8 @@ Partial Public Class FormTipTap
     ''' </summary>
     ''' <param name="oListView">ListView</param>
     ''' <param name="ColumnName">Name der Spalte</param>
-    ''' <param name="SortDrirection">Art der Sortierung</param>
-    Public Sub SetSorting(ByVal oListView As ListView, ByVal ColumnName As String, ByVal SortDrirection As System.Windows.Forms.SortOrder)
+    ''' <param name="SortDirection">Art der Sortierung</param>
+    Public Sub SetSorting(ByVal oListView As ListView, ByVal ColumnName As String, ByVal SortDirection As System.Windows.Forms.SortOrder)
 
       Dim ColumnHeader As ExtendedColumnHeader
 
@@ -807,7 +807,7 @@ Partial Public Class FormTipTap
         If ColumnHeader.Text = ColumnName Then
 
           ' Sortierungsart merken
-          ColumnHeader.Sorting = SortDrirection
+          ColumnHeader.Sorting = SortDirection
 
           ' sortierung aktivieren
           oListView.ListViewItemSorter = New ListViewComparer(ColumnHeader.Index, ColumnHeader.DataType, ColumnHeader.Sorting)

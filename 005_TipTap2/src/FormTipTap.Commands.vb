@@ -98,7 +98,7 @@ Partial Public Class FormTipTap
 		End If
 	End Sub
 
-	Private Sub DoCommandDectivateTAPI()
+	Private Sub DoCommandDeactivateTAPI()
 		m_Tapi.Deactivate()
 		btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated
 		btnActivate.Pushed = False
@@ -110,7 +110,7 @@ Partial Public Class FormTipTap
 		frmConfig = New Configuration.FormConfiguration
 		' TAPI is shut down while the configuration dialog is open and reactivated afterwards with
 		' whatever device it now names.
-		Me.DoCommandDectivateTAPI()
+		Me.DoCommandDeactivateTAPI()
 
 		With frmConfig
 			.SetConfigurationValues(Me.m_Tapi)
@@ -562,7 +562,7 @@ Partial Public Class FormTipTap
 		' TAPI and the call timer stay off while old items are deleted, and
 		' m_bIsDataOperationActive is true only for the duration of the removal.
 		Me.TimerCallPuffer.Enabled = False
-		Me.DoCommandDectivateTAPI()
+		Me.DoCommandDeactivateTAPI()
 
 		Me.m_bIsDataOperationActive = True
 		g_CallHistory.RemoveOldHistoryItems(AgeInDays)

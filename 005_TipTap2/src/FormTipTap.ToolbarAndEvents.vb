@@ -357,7 +357,7 @@ OUT_EXIT:
 	Private Sub ToolBar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar.ButtonClick
 		If e.Button Is btnActivate Then
 			' The button image doubles as the state: image 1 means TAPI is inactive.
-			If btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated Then DoCommandActivateTAPI() Else DoCommandDectivateTAPI()
+			If btnActivate.ImageIndex = TipTapBtnIcon.IsDeactivated Then DoCommandActivateTAPI() Else DoCommandDeactivateTAPI()
 		End If
 		If e.Button Is btnEditConfiguration Then DoCommandEditConfiguration(Configuration.ConfigurationTab.TAPI)
 		If e.Button Is btnReset Then DoCommandResetTipTap()

@@ -48,7 +48,7 @@ Partial Public Class FormConfiguration
               .Columns.Item(iColumnCounter).Width = -1
               Exit For
             End If
-          Catch Exeption As Exception
+          Catch ex As Exception
           End Try
         Next
       Next
