@@ -80,7 +80,7 @@ Public Class CallSearchManager
   ''' maximum.
   ''' </summary>
   Public Sub FillWithDataReader(ByVal oDataReader As Data.IDataReader, Optional ByVal RecordCount As Integer = -1)
-    Const gc_cColumnNotAvailable As Integer = -1
+    Const cColumnNotAvailable As Integer = -1
     Dim aiColumnIndexTable() As Integer
     Dim iIndex As Integer
     Dim bFound As Boolean
@@ -115,7 +115,7 @@ Public Class CallSearchManager
       Next
 
       If (bFound = False) Then
-        aiColumnIndexTable(iIndex) = gc_cColumnNotAvailable
+        aiColumnIndexTable(iIndex) = cColumnNotAvailable
       End If
     Next
 
@@ -148,7 +148,7 @@ Public Class CallSearchManager
 
             iDataReaderColumn = aiColumnIndexTable(iDataTableColumn)
 
-            If (iDataReaderColumn > gc_cColumnNotAvailable) Then
+            If (iDataReaderColumn > cColumnNotAvailable) Then
               ' MaxLength is set only for columns with a Size. Their values go in as text, and a
               ' DBNull leaves the cell null.
               If (.MaxLength > 0) Then

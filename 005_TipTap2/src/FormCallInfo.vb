@@ -108,7 +108,7 @@ Public Class FormCallInfo
         ReDim m_aPosition(cMaxCountPositions - 1)
         Dim yIndex As Double = m_lHideTop
         Dim cMaxPosIndex As Double = cMaxCountPositions
-        Dim e As Double = 1 / 2
+        Dim dExponent As Double = 1 / 2
         Dim xValue As Double = 1
         Dim yDelta As Double = m_lHideTop - m_lVisibleTop
         ' This loop borrows m_lIndex, and the Start phase resets it to 0.
@@ -116,34 +116,34 @@ Public Class FormCallInfo
             ' Top = hideTop - sqrt(i/10) * delta gives fast steps that slow near the top. With
             ' hideTop 1200 and delta 280, i=1 gives 1111 and i=9 gives 934. No entry equals
             ' m_lVisibleTop, and the hold phase sets that position.
-            m_aPosition(m_lIndex) = CInt(yIndex - (System.Math.Pow(m_lIndex / (xValue * cMaxPosIndex), e) * yDelta))
+            m_aPosition(m_lIndex) = CInt(yIndex - (System.Math.Pow(m_lIndex / (xValue * cMaxPosIndex), dExponent) * yDelta))
         Next
 
         'Anruf-Icon anzeigen
-        Dim oSB2 As New System.Text.StringBuilder
-        oSB2.Append(g_Res.GetText(GlobalRes.Text.Call))
-        oSB2.Append(" ")
-        oSB2.Append(m_oCallItem.CallDirectionString())
-        oSB2.Append(ControlChars.NewLine)
+        Dim oText As New System.Text.StringBuilder
+        oText.Append(g_Res.GetText(GlobalRes.Text.Call))
+        oText.Append(" ")
+        oText.Append(m_oCallItem.CallDirectionString())
+        oText.Append(ControlChars.NewLine)
         ' With no number, only the unknown text follows, and name and location are skipped.
         If m_oCallItem.CallNumber.Length = 0 Then
-            oSB2.Append(g_Res.GetText(GlobalRes.Text.Unknown))
+            oText.Append(g_Res.GetText(GlobalRes.Text.Unknown))
         Else
-            oSB2.Append(m_oCallItem.CallNumber())
+            oText.Append(m_oCallItem.CallNumber())
             If m_oCallItem.RecordName.Length > 0 Then
-                oSB2.Append(ControlChars.NewLine)
-                oSB2.Append(m_oCallItem.RecordName)
+                oText.Append(ControlChars.NewLine)
+                oText.Append(m_oCallItem.RecordName)
             Else
-                oSB2.Append(ControlChars.NewLine)
-                oSB2.Append(g_Res.GetText(GlobalRes.Text.State_Unknown))
+                oText.Append(ControlChars.NewLine)
+                oText.Append(g_Res.GetText(GlobalRes.Text.State_Unknown))
             End If
             If m_oCallItem.RecordLocation.Length > 0 Then
-                oSB2.Append(ControlChars.NewLine)
-                oSB2.Append(m_oCallItem.RecordLocation)
+                oText.Append(ControlChars.NewLine)
+                oText.Append(m_oCallItem.RecordLocation)
             End If
         End If
 
-        Me.lbInfo.Text = oSB2.ToString
+        Me.lbInfo.Text = oText.ToString
         ' RecordType must be a valid index into ilRecordType, or the image lookup throws.
         Me.picRecordType.Image = ilRecordType.Images(m_oCallItem.RecordType)
 
@@ -165,27 +165,27 @@ Public Class FormCallInfo
     ''' </remarks>
     Private Function SendToTopOfDesktop(ByVal oForm As System.Windows.Forms.Form, ByVal TopMost As Boolean) As Boolean
 
-        Dim lParentID As IntPtr 'Benötigt für Attachthread function
-        Dim lThisUsHandle As IntPtr = oForm.Handle
-        Dim lParentThreadID As Integer  'PId of our parent process
+        Dim hForegroundWindow As IntPtr 'Benötigt für Attachthread function
+        Dim hThisWindow As IntPtr = oForm.Handle
+        Dim lForegroundThreadID As Integer  'Thread ID of the foreground window
         Dim lThisThreadID As Integer    'Process ID of the process we're assigning hwnd to
         Dim blnReturn As Boolean        'return value
 
-        lThisThreadID = GetWindowThreadProcessId(lThisUsHandle, 0)
-        lParentID = GetForegroundWindow()
-        lParentThreadID = GetWindowThreadProcessId(lParentID, 0)
+        lThisThreadID = GetWindowThreadProcessId(hThisWindow, 0)
+        hForegroundWindow = GetForegroundWindow()
+        lForegroundThreadID = GetWindowThreadProcessId(hForegroundWindow, 0)
 
         ' SetForegroundWindow is refused for a thread that does not own the foreground input.
         ' Attaching to that thread lets the call through, and detaching follows right after.
-        If lParentThreadID = lThisThreadID Then
-            blnReturn = CBool(SetForegroundWindow(lThisUsHandle))
+        If lForegroundThreadID = lThisThreadID Then
+            blnReturn = CBool(SetForegroundWindow(hThisWindow))
         Else
             'Die beiden Threads an einander hängen
-            AttachThreadInput(lParentThreadID, lThisThreadID, -1)
+            AttachThreadInput(lForegroundThreadID, lThisThreadID, -1)
             'Foreground Window holen
-            blnReturn = CBool(SetForegroundWindow(lThisUsHandle))
+            blnReturn = CBool(SetForegroundWindow(hThisWindow))
             'Die Threads wieder voneinander trennen
-            AttachThreadInput(lParentThreadID, lThisThreadID, 0)
+            AttachThreadInput(lForegroundThreadID, lThisThreadID, 0)
         End If
 
 

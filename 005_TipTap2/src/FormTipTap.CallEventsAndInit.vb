@@ -764,10 +764,10 @@ Partial Public Class FormTipTap
       End With
 
       'ExtendedColumnHeader
-      Dim X As New ExtendedColumnHeader()
+      Dim oColumnHeader As New ExtendedColumnHeader()
 
-      X.AssignImageListToColumnHeader(Me.lvCallHistory, Me.ilExtendedColumnHeader)
-      X.AssignImageListToColumnHeader(Me.lvCallSearch, Me.ilExtendedColumnHeader)
+      oColumnHeader.AssignImageListToColumnHeader(Me.lvCallHistory, Me.ilExtendedColumnHeader)
+      oColumnHeader.AssignImageListToColumnHeader(Me.lvCallSearch, Me.ilExtendedColumnHeader)
 
     End Sub
 
@@ -867,8 +867,8 @@ Partial Public Class FormTipTap
             ' Integer.Parse throws on empty, non-numeric or out-of-range text. That error, and any
             ' error from the speed dial itself, is shown as a message.
             Me.DoCommandSpeedDial(Integer.Parse(sValue))
-          Catch X As Exception
-            MsgBox(X.Message)
+          Catch ex As Exception
+            MsgBox(ex.Message)
           End Try
 
         Case Else

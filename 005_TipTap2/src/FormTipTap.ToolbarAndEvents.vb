@@ -74,11 +74,11 @@ Partial Public Class FormTipTap
 		End Select
 	End Sub
 	Private Sub DoCommandShowInfo()
-		Dim FormInfo As New FormInfo
-		With FormInfo
+		Dim oFormInfo As New FormInfo
+		With oFormInfo
 			.ShowDialog()
 		End With
-		FormInfo = Nothing
+		oFormInfo = Nothing
 	End Sub
 	Private Sub DoCommandUpdateDurations()
 		g_CallHistory.UpdateDurationsInListview()

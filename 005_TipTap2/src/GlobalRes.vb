@@ -102,30 +102,30 @@ Public Class GlobalRes
 
   Public Function GetText(ByVal ResText As Text, ByVal ParamArray arg() As String) As String
     ' TextRessource ermitteln
-    Dim RS As String
-    Dim i As String
+    Dim sResText As String
+    Dim sText As String
     ' XStr never fails outward. A missing text comes back as "ResourceText(name)" and is then
     ' formatted like any other text.
-    RS = XStr(ResText)
+    sResText = XStr(ResText)
     Try
       ' A format error, such as "{1}" with one argument, is shown as a message, and the function
       ' then returns the unformatted text.
-      i = String.Format(RS, arg)
+      sText = String.Format(sResText, arg)
     Catch ex As Exception
       MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & System.Environment.NewLine & System.Environment.NewLine & ex.ToString)
-      i = RS
+      sText = sResText
     End Try
-    Return i
+    Return sText
   End Function
 
   Public Function GetIcon(ByVal ResIcon As Icon) As System.Drawing.Icon
-    Dim RS As String
-    RS = ResIcon.ToString
+    Dim sResName As String
+    sResName = ResIcon.ToString
     Try
       ' After an error message the function returns Nothing.
-      Return CType(m_ResMan.GetObject(RS), Drawing.Icon)
+      Return CType(m_ResMan.GetObject(sResName), Drawing.Icon)
     Catch ex As Exception
-      MsgBox("Fehler bei ResourceIcon '" & RS & "'." & System.Environment.NewLine & System.Environment.NewLine & ex.ToString)
+      MsgBox("Fehler bei ResourceIcon '" & sResName & "'." & System.Environment.NewLine & System.Environment.NewLine & ex.ToString)
     End Try
   End Function
 
@@ -140,15 +140,15 @@ Public Class GlobalRes
   End Function
 
   Private Function XStr(ByVal ResText As Text) As String
-    Dim S As String
-    S = ResText.ToString
+    Dim sKey As String
+    sKey = ResText.ToString
     Try
       ' A missing key makes GetObject return Nothing, so ToString throws and the catch returns the
       ' placeholder text.
-      Return m_ResMan.GetObject(S).ToString
+      Return m_ResMan.GetObject(sKey).ToString
     Catch ex As Exception
-      MsgBox("Fehler bei ResourceText '" & S & "'." & System.Environment.NewLine & ex.ToString)
-      Return "ResourceText(" & S & ")"
+      MsgBox("Fehler bei ResourceText '" & sKey & "'." & System.Environment.NewLine & ex.ToString)
+      Return "ResourceText(" & sKey & ")"
     End Try
   End Function
 

@@ -321,14 +321,14 @@ Public Class TipTapConfigurationRes
   End Sub
 
   Public Function GetText(ByVal ResText As Text, ByVal ParamArray arg() As String) As String
-    Dim sRouting As String = Me.XStr(ResText)
+    Dim sResText As String = Me.XStr(ResText)
 
     Try
       ' If formatting fails, a message is shown and the function returns the unformatted text.
-      GetText = String.Format(sRouting, arg)
+      GetText = String.Format(sResText, arg)
     Catch ex As System.Exception
       MsgBox("Fehler bei ResourceText '" & ResText.ToString & "'." & System.Environment.NewLine & System.Environment.NewLine & ex.ToString)
-      GetText = sRouting
+      GetText = sResText
     End Try
   End Function
 
