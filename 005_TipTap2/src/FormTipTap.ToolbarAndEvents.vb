@@ -229,39 +229,39 @@ Partial Public Class FormTipTap
 		Dim bEnable As Boolean
 		' Only the first ten entries map to buttons. Buttons past the list count are left as they
 		' were.
-		For i = 0 To g_configuration.SpeedDialList.Count - 1
-			bEnable = (g_configuration.SpeedDialList(i).Number <> String.Empty)
+		For i = 0 To g_Configuration.SpeedDialList.Count - 1
+			bEnable = (g_Configuration.SpeedDialList(i).Number <> String.Empty)
 			Select Case i
 				Case 0
 					btnSpeedDial0.Visible = bEnable
-					btnSpeedDial0.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial0.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 1
 					btnSpeedDial1.Visible = bEnable
-					btnSpeedDial1.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial1.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 2
 					btnSpeedDial2.Visible = bEnable
-					btnSpeedDial2.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial2.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 3
 					btnSpeedDial3.Visible = bEnable
-					btnSpeedDial3.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial3.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 4
 					btnSpeedDial4.Visible = bEnable
-					btnSpeedDial4.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial4.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 5
 					btnSpeedDial5.Visible = bEnable
-					btnSpeedDial5.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial5.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 6
 					btnSpeedDial6.Visible = bEnable
-					btnSpeedDial6.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial6.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 7
 					btnSpeedDial7.Visible = bEnable
-					btnSpeedDial7.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial7.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 8
 					btnSpeedDial8.Visible = bEnable
-					btnSpeedDial8.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial8.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 				Case 9
 					btnSpeedDial9.Visible = bEnable
-					btnSpeedDial9.ToolTipText = g_configuration.SpeedDialList(i).ToString
+					btnSpeedDial9.ToolTipText = g_Configuration.SpeedDialList(i).ToString
 			End Select
 		Next i
 	End Sub

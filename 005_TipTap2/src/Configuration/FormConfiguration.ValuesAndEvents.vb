@@ -49,7 +49,7 @@ Namespace Configuration
             txbIncomingCallRemovePrefix.Text = Config.Tapi.IncomingCallPrefix
 
             ckOutgoingCallRemovePrefix.Checked = Config.Tapi.OutgoingCallRemovePrefix
-            txbOutgoingCallRemovePrefix.Enabled = Config.tapi.OutgoingCallRemovePrefix
+            txbOutgoingCallRemovePrefix.Enabled = Config.Tapi.OutgoingCallRemovePrefix
             txbOutgoingCallRemovePrefix.Text = Config.Tapi.OutgoingCallPrefix
 
             ckIncomingCallAddPrefix.Checked = Config.Tapi.IncomingCallAddPrefix
@@ -198,7 +198,7 @@ Namespace Configuration
             Config.Tapi.DeviceName = cbxTAPIDevice.SelectedItem.ToString
 
             'Logging
-            If Config.tapi.EnableLogging <> ckTAPILogging.Checked Then
+            If Config.Tapi.EnableLogging <> ckTAPILogging.Checked Then
                 Config.Tapi.EnableLogging = ckTAPILogging.Checked
                 m_bTAPIProtocolChanged = True 'This will reset Logging
             End If
