@@ -704,7 +704,7 @@ Namespace Configuration
 
         Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
             ' Selects the third tab page, so this depends on the tab order.
-            TabControl.SelectedTab = TabControl.TabPages.Item(2)
+            TabControl.SelectedTab = TabControl.TabPages.Item(ConfigurationTab.PopUp)
         End Sub
     End Class
 End Namespace
