@@ -233,7 +233,7 @@ Public Class FormCallInfo
             Case BlendPhase.MoveIn
                 'In der MoveIn-Phase TOP Position setzen und
                 ' m_lIndex hochzählen (max. Array-Länge).
-                Me.Top = CInt(m_aPosition(m_lIndex))
+                Me.Top = m_aPosition(m_lIndex)
                 m_lIndex += 1
                 If m_lIndex >= cMaxCountPositions Then
                     Me.TimerPopUp.Interval = 100
@@ -264,7 +264,7 @@ Public Class FormCallInfo
 
             Case BlendPhase.MoveOut
                 'In der MoveOut-Phase TOP Position setzen und m_lIndex runterzählen.
-                Me.Top = CInt(m_aPosition(m_lIndex))
+                Me.Top = m_aPosition(m_lIndex)
                 m_lIndex -= 1
                 If m_lIndex <= -1 Then
                     Me.TimerPopUp.Interval = 100

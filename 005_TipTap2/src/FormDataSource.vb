@@ -86,7 +86,7 @@ Public Class FormDataSource
             Me.ErrorProvider.SetError(sender, "")
         End If
 
-        If e.Cancel Then CType(sender, TextBox).Focus()
+        If e.Cancel Then oText.Focus()
         oText = Nothing
     End Sub
 
@@ -105,7 +105,7 @@ Public Class FormDataSource
             Me.ErrorProvider.SetError(sender, "")
         End If
 
-        If e.Cancel Then CType(sender, TextBox).Focus()
+        If e.Cancel Then oText.Focus()
 
         oText = Nothing
         o = Nothing

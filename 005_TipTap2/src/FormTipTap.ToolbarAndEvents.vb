@@ -418,7 +418,7 @@ OUT_EXIT:
 		If Me.WindowState = FormWindowState.Minimized Then
 			Me.WindowState = FormWindowState.Normal
 		Else
-			SetForegroundWindow(CType(Me.Handle, System.IntPtr))
+			SetForegroundWindow(Me.Handle)
 		End If
 	End Sub
 

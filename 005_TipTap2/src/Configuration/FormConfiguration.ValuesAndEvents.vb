@@ -430,7 +430,7 @@ Namespace Configuration
         Private Sub cmdTAPIProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTAPIProperties.Click
             ' Uses the line name currently shown in the combo box, which may differ from the saved
             ' DeviceName until the dialog is accepted.
-            g_Tapi.ShowProperties(cbxTAPIDevice.Text, CType(Me, Windows.Forms.IWin32Window).Handle.ToInt32)
+            g_Tapi.ShowProperties(cbxTAPIDevice.Text, Me.Handle.ToInt32)
         End Sub
 
 
@@ -465,14 +465,14 @@ Namespace Configuration
 
             ' An empty URL is only an error while the custom connection is selected.
             If txb.Text.Length = 0 And optACTRemoteConnectionCustom.Checked = True Then
-                ErrorProvider.SetError(CType(sender, TextBox), "URL fehlt.")
+                ErrorProvider.SetError(txb, "URL fehlt.")
                 e.Cancel = True
             Else
-                ErrorProvider.SetError(CType(sender, TextBox), "")
+                ErrorProvider.SetError(txb, "")
             End If
             ' Focus returns to the field so the user sees which entry blocks closing.
             If e.Cancel Then
-                CType(sender, TextBox).Focus()
+                txb.Focus()
             End If
             txb = Nothing
         End Sub
@@ -493,13 +493,13 @@ Namespace Configuration
             txb.Text = txb.Text.Trim()
 
             If txb.Text.Length = 0 And ckIncomingCallRemovePrefix.Checked = True Then
-                ErrorProvider.SetError(CType(sender, TextBox), "Präfix fehlt.")
+                ErrorProvider.SetError(txb, "Präfix fehlt.")
                 e.Cancel = True
             Else
-                ErrorProvider.SetError(CType(sender, TextBox), "")
+                ErrorProvider.SetError(txb, "")
             End If
             If e.Cancel Then
-                CType(sender, TextBox).Focus()
+                txb.Focus()
             End If
             txb = Nothing
         End Sub
@@ -509,13 +509,13 @@ Namespace Configuration
             txb.Text = txb.Text.Trim()
 
             If txb.Text.Length = 0 And ckOutgoingCallRemovePrefix.Checked = True Then
-                ErrorProvider.SetError(CType(sender, TextBox), "Präfix fehlt.")
+                ErrorProvider.SetError(txb, "Präfix fehlt.")
                 e.Cancel = True
             Else
-                ErrorProvider.SetError(CType(sender, TextBox), "")
+                ErrorProvider.SetError(txb, "")
             End If
             If e.Cancel Then
-                CType(sender, TextBox).Focus()
+                txb.Focus()
             End If
             txb = Nothing
         End Sub
@@ -525,13 +525,13 @@ Namespace Configuration
             txb.Text = txb.Text.Trim()
 
             If txb.Text.Length = 0 And ckIncomingCallAddPrefix.Checked = True Then
-                ErrorProvider.SetError(CType(sender, TextBox), "Präfix fehlt.")
+                ErrorProvider.SetError(txb, "Präfix fehlt.")
                 e.Cancel = True
             Else
-                ErrorProvider.SetError(CType(sender, TextBox), "")
+                ErrorProvider.SetError(txb, "")
             End If
             If e.Cancel Then
-                CType(sender, TextBox).Focus()
+                txb.Focus()
             End If
             txb = Nothing
         End Sub
@@ -541,13 +541,13 @@ Namespace Configuration
             txb.Text = txb.Text.Trim()
 
             If txb.Text.Length = 0 And ckOutgoingCallAddPrefix.Checked = True Then
-                ErrorProvider.SetError(CType(sender, TextBox), "Präfix fehlt.")
+                ErrorProvider.SetError(txb, "Präfix fehlt.")
                 e.Cancel = True
             Else
-                ErrorProvider.SetError(CType(sender, TextBox), "")
+                ErrorProvider.SetError(txb, "")
             End If
             If e.Cancel Then
-                CType(sender, TextBox).Focus()
+                txb.Focus()
             End If
             txb = Nothing
         End Sub

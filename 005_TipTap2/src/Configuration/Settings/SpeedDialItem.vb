@@ -107,7 +107,7 @@ Namespace Configuration.Settings
 
         Public ReadOnly Property MaxCount() As Integer
             Get
-                Return CType(m_MaxCount, Integer)
+                Return m_MaxCount
             End Get
         End Property
 
