@@ -691,7 +691,6 @@ Public Class ACTApplication
     Private Function CreateRemotingObject() As Boolean
         Dim obj As Object
         Dim sRemotingURL As String
-        Dim sTest As String
 
         ' The proxy is created once per instance and then reused without checking again. If the
         ' remote host goes away later, the failure shows up as an exception inside the callers'
@@ -730,7 +729,7 @@ Public Class ACTApplication
         End If
 
         Try
-            sTest = m_oACTApp.Name()
+            m_oACTApp.Name()
         Catch ex As Exception
             ' Reset the cached proxy so that the next call tries to connect again instead of
             ' reusing one that does not work.

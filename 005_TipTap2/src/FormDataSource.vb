@@ -94,7 +94,6 @@ Public Class FormDataSource
                                               ByVal e As System.ComponentModel.CancelEventArgs) _
                                               Handles txbACTDatabaseName.Validating
         Dim oText As TextBox
-        Dim o As TextBox = Me.txbACTDatabaseName
         oText = CType(sender, TextBox)
 
         oText.Text = oText.Text.Trim
@@ -108,7 +107,6 @@ Public Class FormDataSource
         If e.Cancel Then oText.Focus()
 
         oText = Nothing
-        o = Nothing
     End Sub
 
     Private Sub lbOptions_Click(sender As Object, e As EventArgs) _

@@ -504,7 +504,6 @@ Partial Public Class FormTipTap
 	Private Sub DoCommandShowACTRecord(ByVal oCallItem As CallHistoryItem)
 		Dim oACTApplication As ACTApplication
 		Dim aIDs As Guid()
-		Dim oID As Guid
 
 		Try
 
@@ -514,8 +513,7 @@ Partial Public Class FormTipTap
 			ReDim aIDs(0)
 			' RecordID must be a GUID string. Otherwise the Guid constructor throws, and the Catch
 			' shows the exception.
-			oID = New Guid(oCallItem.RecordID)
-			aIDs(0) = oID
+			aIDs(0) = New Guid(oCallItem.RecordID)
 
 			oACTApplication = Me.GetACTApplication
 			' Exit Try skips to the cursor and status reset below.

@@ -66,7 +66,7 @@ Public Class HTTPBrowser
     'den HTML-Code der angegebenen Seite einlesen
     Public Sub Browse()
         Dim abBuffer(8191) As Byte
-        Dim lCount, lTotalCount2 As Integer
+        Dim lCount As Integer
         Dim objEncoding As System.Text.Encoding
         Dim objDecoder As System.Text.Decoder
         Dim acChars() As Char
@@ -104,7 +104,6 @@ Public Class HTTPBrowser
 
         objStream = objHTTP_WebResponse.GetResponseStream()
 
-        lTotalCount2 = 0
         Try
             objEncoding = System.Text.Encoding.GetEncoding(objHTTP_WebResponse.CharacterSet)
         Catch exc As Exception
@@ -125,7 +124,6 @@ Public Class HTTPBrowser
                 ' sees HTMLCode as empty.
                 System.Windows.Forms.Application.DoEvents()
             End If
-            lTotalCount2 = lTotalCount2 + 1
         Loop While lCount <> 0
         objStream.Close()
         objHTTP_WebResponse.Close()
