@@ -130,13 +130,10 @@ Public Class frmInfo
 
     Private Sub lvRegistrierung_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvRegistrierung.Click
         ' SubItems(1) is the value column added by PrintRegistrierung.
-        Try
-            CopyTextToClipboard(lvRegistrierung.FocusedItem.SubItems(1).Text)
+        If CopyTextToClipboard(lvRegistrierung.FocusedItem.SubItems(1).Text) Then
             MsgBox("Der Wert '" & lvRegistrierung.FocusedItem.SubItems(1).Text & "' wurde in die Zwischen ablage" & _
                         "kopiert.")
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
-        End Try
+        End If
     End Sub
 
     Private Sub lvProgramDetails_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvProgramDetails.SelectedIndexChanged
@@ -148,29 +145,27 @@ Public Class frmInfo
     End Sub
 
     Private Sub lvProgramDetails_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvProgramDetails.Click
-        Try
-            CopyTextToClipboard(lvProgramDetails.FocusedItem.SubItems(1).Text)
+        If CopyTextToClipboard(lvProgramDetails.FocusedItem.SubItems(1).Text) Then
             MsgBox("Der Wert '" & lvProgramDetails.FocusedItem.SubItems(1).Text & "' wurde in die Zwischen ablagekopiert.")
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
-        End Try
+        End If
     End Sub
 
     ''' <summary>
-    ''' Clipboard errors are passed on to the callers, which show them instead of the
-    ''' confirmation.
+    ''' A clipboard error is shown here and gives False, so the callers show their confirmation
+    ''' only when the text was copied.
     ''' </summary>
-    Private Sub CopyTextToClipboard(ByVal sText As String)
+    Private Function CopyTextToClipboard(ByVal sText As String) As Boolean
         Dim dt As New DataObject
         Try
             dt.SetData(DataFormats.Text, sText)
             Clipboard.SetDataObject(dt)
         Catch ex As Exception
             '  Fehler bei Kopieren in die Zwischenablage
-            Throw
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation Or MsgBoxStyle.OKOnly)
+            Return False
         End Try
-
-    End Sub
+        Return True
+    End Function
 
     Private Sub Splitter1_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles Splitter1.SplitterMoved
         RefreshMinSize()
@@ -232,10 +227,11 @@ Public Class frmInfo
     End Sub
 
     Private Function IsSiteVersionNewer(ByVal sVersionSite As String) As Boolean
+        Dim oInstalled As System.Version = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version
         Try
-            Return New System.Version(sVersionSite).CompareTo(System.Reflection.Assembly.GetExecutingAssembly.GetName.Version) > 0
+            Return New System.Version(sVersionSite).CompareTo(oInstalled) > 0
         Catch ex As Exception
-            Return sVersionSite <> System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
+            Return sVersionSite <> oInstalled.ToString
         End Try
     End Function
 End Class
