@@ -612,8 +612,9 @@ Public Class ACTApplication
             objSearcher = New ManagementObjectSearcher(objScope, objQuery)
             colMProcesses = objSearcher.Get()
         Catch ex As Exception
-            MsgBox(String.Format("Es ist ein Fehler bei der WMI-Abfrage '{0}' aufgetreten.", WMIQuery) & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
-            SetError(String.Format("Es ist ein Fehler bei der WMI-Abfrage '{0}' aufgetreten.", WMIQuery) & vbNewLine & ex.Message)
+            Dim sMessage As String = String.Format("Es ist ein Fehler bei der WMI-Abfrage '{0}' aufgetreten.", WMIQuery) & vbNewLine & ex.Message
+            MsgBox(sMessage, MsgBoxStyle.Exclamation)
+            SetError(sMessage)
             Return Nothing
         End Try
 
