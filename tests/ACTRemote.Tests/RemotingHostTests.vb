@@ -24,6 +24,7 @@ Public Class RemotingHostTests
             Assert.True(host.IsActive, host.ErrorMessage)
             Assert.Matches("^tcp://[^:/]+:[1-9][0-9]*/" & cName & "_", host.URL)
             Assert.Equal(host.URL, Registry.CurrentUser.OpenSubKey(cKey).GetValue("RemotingURL"))
+            Assert.Equal(host.URL, host.GetRemotingURL())
             Assert.Equal("ACTDemo", DatabaseVia(host.URL))
 
             host.Deactivate()

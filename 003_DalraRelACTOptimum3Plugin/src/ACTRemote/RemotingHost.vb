@@ -258,7 +258,7 @@ RemotingObjectCloseup:
 
   Public Function GetRemotingURL() As String
     Dim oRegKey As RegistryKey
-    Dim sRegKey As String = "SOFTWARE\DalraRel\ACTRemote"
+    Dim sRegKey As String = String.Format("{0}\{1}", sRegKeyBasis, m_sRemotingName)
     oRegKey = Registry.CurrentUser.OpenSubKey(sRegKey)
     If Not oRegKey Is Nothing Then
       Dim sValue As String = oRegKey.GetValue(sRegValueRemotingURL, "")
