@@ -1461,7 +1461,7 @@ EndOfFunction:
 
     ''' <summary>
     ''' Only calls on m_oLine are searched, compared case-insensitively as Guid strings. A call
-    ''' whose User_Data3 is Nothing makes ToString throw.
+    ''' whose User_Data3 is still Nothing (OnNewCall has not given it its Guid) is skipped.
     ''' </summary>
     Private Function GetTapiCallFromCallID(ByVal oCallID As Guid) As TAPICall
         If m_Tapi Is Nothing = True Then
@@ -1477,7 +1477,7 @@ EndOfFunction:
             oCall = m_oLine.Calls.Item(i)
             ' The first call with a matching Guid wins. Nothing is returned when there is no
             ' match, and the callers then do nothing.
-            If String.Compare(oCall.User_Data3.ToString, oCallID.ToString, True) = 0 Then
+            If (oCall.User_Data3 Is Nothing = False) AndAlso String.Compare(oCall.User_Data3.ToString, oCallID.ToString, True) = 0 Then
                 Return oCall
             End If
         Next i

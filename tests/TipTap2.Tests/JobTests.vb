@@ -81,6 +81,19 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub DroppingACallSkipsADialledCallThatHasNoCallIDYet()
+        App.Prepare()
+        ModuleMain.g_Configuration = New TipTapConfiguration
+        Dim oTapi As New TapiManager(New AxTAPIEXLib.AxTAPIExCtl)
+        oTapi.Activate("TAPIEx Line 1")
+        ' The dialled call gets its CallID in OnNewCall, at the line's next tick (no message loop here).
+        oTapi.CallNumber("1234")
+        oTapi.DropCall(New CallHistoryItem With {.CallID = Guid.NewGuid})
+        Assert.False(oTapi.HasAnError, oTapi.ErrorMessage)
+        oTapi.Deactivate()
+    End Sub
+
+    <Fact>
     Public Sub CommandsOfASecondInstanceDialAndSpeedDial()
         App.NewConfiguration(True, Sub(c)
                                        c.Tapi.UseOwnDialSettings = True
