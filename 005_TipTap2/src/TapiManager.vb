@@ -669,15 +669,13 @@ CleanUp:
                 Exit Sub
             End If
 
-            ' The search reassigns m_oLine. After it, m_oLine is the matched line, or the last
-            ' line when no name matched. CallNumber, the Can… properties and GetTapiCallFromCallID
-            ' all use m_oLine.
+            ' The search has its own variable, so m_oLine stays the line that Activate opened.
             For i As Integer = 0 To .Lines.Count - 1
-                m_oLine = .Lines.Item(i)
+                Dim oLine As TAPILine = .Lines.Item(i)
                 ' Device names are compared case-insensitively.
-                If m_oLine.Name.ToLower = TapiDeviceName.ToLower Then
+                If oLine.Name.ToLower = TapiDeviceName.ToLower Then
                     Try
-                        m_oLine.ConfigDlg(WindowHandle, "")
+                        oLine.ConfigDlg(WindowHandle, "")
                     Catch ex As Exception
                         SetError("TAPI-Device has no Properties" & vbNewLine & ex.Message)
                     End Try
@@ -704,17 +702,17 @@ CleanUp:
             End If
 
             For i As Integer = 0 To .Lines.Count - 1
-                m_oLine = .Lines.Item(i)
+                Dim oLine As TAPILine = .Lines.Item(i)
 
-                If m_oLine.Name.ToLower = TapiDeviceName.ToLower Then
+                If oLine.Name.ToLower = TapiDeviceName.ToLower Then
                     Try
                         Dim oCapabilities As StringBuilder
                         Dim oLineCaps As ILineCaps
                         oCapabilities = New StringBuilder
-                        oCapabilities.Append("Name: " & m_oLine.Name & vbNewLine)
-                        oCapabilities.Append("Privilege: " & DumpFlags(m_oLine.Privilege, GetType(LINECALLPRIVILEGE)) & vbNewLine)
+                        oCapabilities.Append("Name: " & oLine.Name & vbNewLine)
+                        oCapabilities.Append("Privilege: " & DumpFlags(oLine.Privilege, GetType(LINECALLPRIVILEGE)) & vbNewLine)
 
-                        oLineCaps = m_oLine.Caps
+                        oLineCaps = oLine.Caps
                         If oLineCaps Is Nothing Then
                         Else
                             oCapabilities.Append("Address Capability: " & vbNewLine & vbTab & Replace(oLineCaps.Address_Capability_Flag_Str, vbNewLine, vbNewLine & vbTab) & vbNewLine)
