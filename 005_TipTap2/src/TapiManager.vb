@@ -601,10 +601,10 @@ CleanUp:
         Try
             'Falls eine Stadtvorwahl bei einer Inlands- oder Auslandstelefonnummer vorangestellt ist,
             'dann als Ortsgespräch abwickeln.
-            If m_sCurrentAreaCode.Length > 0 Then
-                ' Any parsed number beginning with the current area code is switched to Local,
-                ' whatever its length. So the local access code, not the long distance one, is
-                ' prefixed to it.
+            If m_sCurrentAreaCode.Length > 0 And oDialNumberType <> DialNumberType.Intern Then
+                ' Any parsed number other than an internal one that begins with the current area
+                ' code is switched to Local, whatever its length. So the local access code, not
+                ' the long distance one, is prefixed to it.
                 If sParsedNumber.IndexOf(m_sCurrentAreaCode) = 0 Then
                     oDialNumberType = DialNumberType.Local
                 End If

@@ -50,6 +50,8 @@ Public Class NumberTests
         Assert.Equal("00891234567", ModuleMain.g_Tapi.GetParsedNumberForCall("0891234567", ""))
         Assert.Equal("01234567", ModuleMain.g_Tapi.GetParsedNumberForCall("1234567", ""))
         Assert.Equal("1234", ModuleMain.g_Tapi.GetParsedNumberForCall("1234", ""))
+        ' An internal number that begins with the area code (30) stays internal.
+        Assert.Equal("3012", ModuleMain.g_Tapi.GetParsedNumberForCall("3012", ""))
     End Sub
 
 End Class
