@@ -31,8 +31,8 @@ Namespace Configuration
                     cbxTAPIDevice.Items.Add(Tapi.LineName(i))
                 End If
             Next
-            'Set the selected name in the combobox
-            cbxTAPIDevice.SelectedIndex = LineID
+            'Set the selected name in the combobox (none without any TAPI line)
+            If cbxTAPIDevice.Items.Count > 0 Then cbxTAPIDevice.SelectedIndex = LineID
 
             ckUseIdleStateAsDisconnectEvent.Checked = Config.Tapi.UseIdleStateAsDisconnectEvent
             ckTAPILogging.Checked = Config.Tapi.EnableLogging
@@ -195,7 +195,7 @@ Namespace Configuration
             Dim Config As TipTapConfiguration = g_Configuration
             Dim i As Integer
 
-            Config.Tapi.DeviceName = cbxTAPIDevice.SelectedItem.ToString
+            Config.Tapi.DeviceName = cbxTAPIDevice.Text
 
             'Logging
             If Config.Tapi.EnableLogging <> ckTAPILogging.Checked Then

@@ -93,7 +93,7 @@ Partial Public Class FormConfiguration
   End Sub
 
   Private Sub cmdShowTAPIInfos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdShowTAPIInfos.Click
-    g_Tapi.ShowInfos(Me.cbxTAPIDevice.SelectedItem.ToString)
+    g_Tapi.ShowInfos(Me.cbxTAPIDevice.Text)
     ' Failures from ShowInfos are reported through HasAnError and ErrorMessage, not as exceptions.
     If g_Tapi.HasAnError Then
       MsgBox(g_Tapi.ErrorMessage)
