@@ -283,10 +283,13 @@ Partial Public Class FormTipTap
 	End Sub
 	Private Sub SetPanelCallingNumbers(ByVal sNumbers As String)
 		plCallingNumbers.Text = sNumbers
+		If m_aCallingNumbersIcons Is Nothing Then
+			m_aCallingNumbersIcons = New System.Drawing.Icon() {System.Drawing.Icon.FromHandle(CType(ilStatusbar.Images(0), System.Drawing.Bitmap).GetHicon()), System.Drawing.Icon.FromHandle(CType(ilStatusbar.Images(1), System.Drawing.Bitmap).GetHicon())}
+		End If
 		If sNumbers.Length > 0 Then
-			plCallingNumbers.Icon = System.Drawing.Icon.FromHandle(CType(ilStatusbar.Images(0), System.Drawing.Bitmap).GetHicon())
+			plCallingNumbers.Icon = m_aCallingNumbersIcons(0)
 		Else
-			plCallingNumbers.Icon = System.Drawing.Icon.FromHandle(CType(ilStatusbar.Images(1), System.Drawing.Bitmap).GetHicon())
+			plCallingNumbers.Icon = m_aCallingNumbersIcons(1)
 		End If
 	End Sub
 #End Region

@@ -111,6 +111,8 @@ Partial Public Class FormTipTap
     Private m_lMissedCallEventCounter As Integer
     Private m_NumberAnalyzer As NumberAnalyzer
     Private m_oPopupCallItem As CallHistoryItem
+    ' The icons of the calling numbers panel (numbers, none), each made once from ilStatusbar.
+    Private m_aCallingNumbersIcons() As System.Drawing.Icon
     ''' <summary>
     ''' Handlers bound through this field follow whichever TapiManager is assigned to it; assigning
     ''' Nothing detaches them.
